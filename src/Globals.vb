@@ -7,7 +7,7 @@ Imports DevComponents.AdvTree
 Imports System.Data.OleDb
 
 Module Globals
-    Public sec As DPMSecurity
+    Public sec As MySecurity
     Public Enum ApplicationTypes
         DH = 1
         Zahnarzt = 2

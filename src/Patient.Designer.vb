@@ -58,7 +58,7 @@ Partial Class Patient
         Me.DateiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BeendenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.PatientDetails1 = New DALVIVIO.PatientDetails()
+        Me.PatientDetails1 = New DALVIVIO.PatientDetailsFirma()
         Me.Krankengeschichte1 = New DALVIVIO.Krankengeschichte()
         Me.ClsDokumente1 = New DALVIVIO.clsDokumente()
         Me.Recall1 = New DALVIVIO.Recall()
@@ -505,7 +505,7 @@ Partial Class Patient
     Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
-    Friend WithEvents PatientDetails1 As DALVIVIO.PatientDetails
+    Friend WithEvents PatientDetails1 As DALVIVIO.PatientDetailsFirma
     Friend WithEvents SuperTabControl1 As DevComponents.DotNetBar.SuperTabControl
     Friend WithEvents SuperTabControlPanel1 As DevComponents.DotNetBar.SuperTabControlPanel
     Friend WithEvents Stammdaten As DevComponents.DotNetBar.SuperTabItem

@@ -706,7 +706,7 @@ Public Class frmAuswertung
         Dim Daten As New DataSet
         Dim datatable_counter As Integer = 0
         If sqls.Count > 1 Then
-            For sql = 1 To sqls.Count
+            For sql As Integer = 1 To sqls.Count
 
                 Dim clsdb1 As New clsDB
                 clsdb1.Get_Tabledata("Reportdata", "", sqls(sql), "", False, Nothing)

@@ -1,0 +1,11 @@
+''' <summary>The start: sets up the globals the windows read and opens the main window.</summary>
+Module Program
+    Public Sub Main()
+        Application.EnableVisualStyles()
+        Application.SetCompatibleTextRenderingDefault(False)
+        Globals.sec = New MySecurity
+        Globals.sec.Connectionstring = My.Settings.ConnectionString
+        Globals.Mainweindow = New frmMain
+        Application.Run(Globals.Mainweindow)
+    End Sub
+End Module

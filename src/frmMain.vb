@@ -1,0 +1,25 @@
+''' <summary>The MDI main window: one menu that opens the program's windows as its children.</summary>
+Public Class frmMain
+    Inherits Form
+
+    Public Sub New()
+        Me.Text = Globals.Productname
+        Me.IsMdiContainer = True
+        Me.WindowState = FormWindowState.Maximized
+        Dim menu As New MenuStrip
+        Dim fenster As New ToolStripMenuItem("Fenster")
+        fenster.DropDownItems.Add("Patienten", Nothing, Sub() Open_Child(New Patient))
+        fenster.DropDownItems.Add("Mahnungen", Nothing, Sub() Open_Child(New Mahnungen))
+        fenster.DropDownItems.Add("Auswertungen", Nothing, Sub() Open_Child(New frmAuswertung))
+        fenster.DropDownItems.Add("Programmeinstellungen", Nothing, Sub() Open_Child(New frmProgrammeinstellungen))
+        fenster.DropDownItems.Add("Lizenz", Nothing, Sub() Open_Child(New frmDemoMode))
+        menu.Items.Add(fenster)
+        Me.MainMenuStrip = menu
+        Me.Controls.Add(menu)
+    End Sub
+
+    Public Sub Open_Child(ByVal f As Form)
+        f.MdiParent = Me
+        f.Show()
+    End Sub
+End Class

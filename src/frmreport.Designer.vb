@@ -1,0 +1,48 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmreport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.PreviewControl1 = New FastReport.Preview.PreviewControl()
+        Me.SuspendLayout()
+        '
+        'PreviewControl1
+        '
+        Me.PreviewControl1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PreviewControl1.Location = New System.Drawing.Point(0, 0)
+        Me.PreviewControl1.Name = "PreviewControl1"
+        Me.PreviewControl1.Size = New System.Drawing.Size(800, 600)
+        Me.PreviewControl1.TabIndex = 0
+        '
+        'frmreport
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(800, 600)
+        Me.Controls.Add(Me.PreviewControl1)
+        Me.Name = "frmreport"
+        Me.Text = "Auswertung"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents PreviewControl1 As FastReport.Preview.PreviewControl
+End Class
