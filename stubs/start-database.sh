@@ -19,7 +19,7 @@ export DALVIVIO_PGPORT="$PGPORT" DALVIVIO_TDS_PORT="$TDSPORT"
 command -v initdb >/dev/null || PATH="$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -1):$PATH"
 
 as_pg() {
-	if [ "$(id -u)" = 0 ]; then runuser -u postgres -- "$@"; else "$@"; fi
+	if [ "$(id -u)" = 0 ]; then (cd / && runuser -u postgres -- "$@"); else "$@"; fi
 }
 if [ "$(id -u)" = 0 ] && ! id postgres >/dev/null 2>&1; then useradd -r -m postgres; fi
 
@@ -34,7 +34,7 @@ if ! as_pg pg_ctl -D "$PGDATA" status >/dev/null 2>&1; then
 		-o "-p $PGPORT -k /tmp -c listen_addresses=127.0.0.1" start >/dev/null
 fi
 
-PSQL=(psql -X -q -h 127.0.0.1 -p "$PGPORT" -U postgres)
+PSQL=(env PGOPTIONS="-c client_min_messages=warning" psql -X -q -h 127.0.0.1 -p "$PGPORT" -U postgres)
 
 # 2. Database from src/Database/*.sql
 "${PSQL[@]}" -d postgres -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS dalvivio WITH (FORCE)" \
@@ -60,14 +60,14 @@ OUT="$RUN/sqlserver-bin"
 dotnet build "$REPO/stubs/SqlServer/SqlServerStandIn.vbproj" -c Release -o "$OUT" -nologo -v q >"$RUN/sqlserver-build.log" 2>&1 \
 	|| { cat "$RUN/sqlserver-build.log"; exit 1; }
 PIDFILE="$RUN/sqlserver.pid"
-if [ -f "$PIDFILE" ] && kill -0 "$(cat "$PIDFILE")" 2>/dev/null; then
+if [ -f "$PIDFILE" ] && grep -qs SqlServerStandIn "/proc/$(cat "$PIDFILE")/cmdline"; then
 	kill "$(cat "$PIDFILE")"
 	for _ in $(seq 50); do kill -0 "$(cat "$PIDFILE")" 2>/dev/null || break; sleep 0.1; done
 fi
-setsid nohup dotnet "$OUT/SqlServerStandIn.dll" >>"$RUN/sqlserver.log" 2>&1 </dev/null &
+setsid nohup dotnet "$OUT/SqlServerStandIn.dll" >"$RUN/sqlserver.log" 2>&1 </dev/null &
 echo $! >"$PIDFILE"
 for _ in $(seq 300); do
-	if (exec 3<>"/dev/tcp/127.0.0.1/$TDSPORT") 2>/dev/null; then
+	if grep -q "listening on" "$RUN/sqlserver.log" && (exec 3<>"/dev/tcp/127.0.0.1/$TDSPORT") 2>/dev/null; then
 		echo "database ready: PostgreSQL 127.0.0.1:$PGPORT, SQL Server stand-in 127.0.0.1:$TDSPORT"
 		exit 0
 	fi

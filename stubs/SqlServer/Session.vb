@@ -1,6 +1,7 @@
 ' Stand-in for Microsoft SQL Server (DALVIVIO tests and start): one client connection. Pre-login,
 ' login, SQL batches, RPC (stored procedures, sp_executesql) and transaction requests; every
 ' statement runs on PostgreSQL through Npgsql and its results go back as TDS tokens.
+Imports System.Collections
 Imports System.Data
 Imports System.Globalization
 Imports System.Net.Sockets
@@ -15,6 +16,9 @@ Friend Class Session
     Private pg As NpgsqlConnection
     Private fmtOnly, browse, inTx As Boolean
     Private txId As Long
+    Private ReadOnly inbox As New Concurrent.BlockingCollection(Of Tuple(Of Byte, Byte, Byte()))
+    Private ReadOnly gate As New Object
+    Private running As NpgsqlCommand
 
     Private Enum Kind
         Bit
@@ -34,35 +38,58 @@ Friend Class Session
     Sub Run()
         Try
             io = New TdsIO(client.GetStream())
-            Do
-                Dim type, status As Byte
-                Dim data = io.ReadMessage(type, status)
-                If data Is Nothing Then Exit Do
+            Dim receiver As New Threading.Thread(AddressOf Receive) With {.IsBackground = True}
+            receiver.Start()
+            For Each msg In inbox.GetConsumingEnumerable()
+                Dim type = msg.Item1, data = msg.Item3
                 Dim t As New Tokens
-                If (status And &H18) <> 0 AndAlso pg IsNot Nothing Then ResetConnection(t)
+                If (msg.Item2 And &H18) <> 0 AndAlso pg IsNot Nothing Then ResetConnection(t)
                 Select Case type
-                    Case &H12 : io.WriteMessage(4, PreLoginReply()) : Continue Do
+                    Case &H12 : io.WriteMessage(4, PreLoginReply()) : Continue For
                     Case &H10
                         Dim size = Login(data, t)
                         io.WriteMessage(4, t.ToArray())
-                        If size = 0 Then Exit Do
+                        If size = 0 Then Exit For
                         io.PacketSize = size
-                        Continue Do
+                        Continue For
                     Case 1 : Batch(New Payload(data, True).Rest(), t)
                     Case 3 : Rpc(New Payload(data, True), t)
                     Case &HE : Transaction(New Payload(data, True), t)
                     Case 6 : t.Done(&HFD, &H20, 0, 0)
-                    Case Else : Exit Do
+                    Case Else : Exit For
                 End Select
                 io.WriteMessage(4, t.ToArray())
-            Loop
-        Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is SocketException
+            Next
+        Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is SocketException OrElse TypeOf ex Is ObjectDisposedException
         Catch ex As Exception
             Log("connection ended: " & ex.ToString())
         Finally
             pg?.Dispose()
             client.Close()
         End Try
+    End Sub
+
+    ' Reads the client's messages; an attention (cancel, timeout) cancels the running statement at once.
+    Private Sub Receive()
+        Try
+            Do
+                Dim type, status As Byte
+                Dim data = io.ReadMessage(type, status)
+                If data Is Nothing Then Exit Do
+                If type = 6 Then CancelRunning()
+                inbox.Add(Tuple.Create(type, status, data))
+            Loop
+        Catch ex As Exception
+        Finally
+            inbox.CompleteAdding()
+            CancelRunning()
+        End Try
+    End Sub
+
+    Private Sub CancelRunning()
+        SyncLock gate
+            running?.Cancel()
+        End SyncLock
     End Sub
 
     Private Shared Function PreLoginReply() As Byte()
@@ -203,6 +230,9 @@ Friend Class Session
             Using cmd As New NpgsqlCommand(sql, pg)
                 cmd.CommandTimeout = 0
                 If pars IsNot Nothing Then cmd.Parameters.AddRange(pars.ToArray())
+                SyncLock gate
+                    running = cmd
+                End SyncLock
                 Dim behavior = If(fmtOnly, CommandBehavior.SchemaOnly, CommandBehavior.Default) Or If(browse, CommandBehavior.KeyInfo, CommandBehavior.Default)
                 Using r = cmd.ExecuteReader(behavior)
                     Do
@@ -220,9 +250,13 @@ Friend Class Session
         Catch ex As Exception When TypeOf ex Is NpgsqlException OrElse TypeOf ex Is InvalidCastException OrElse
                                    TypeOf ex Is OverflowException OrElse TypeOf ex Is NotSupportedException OrElse TypeOf ex Is InvalidOperationException
             Dim pe = TryCast(ex, PostgresException)
-            Log("error: " & ex.Message & " in: " & sql)
+            Log("error: " & ex.Message.Replace(vbLf, " ") & " in: " & sql)
             t.ErrorToken(ErrorNumber(pe?.SqlState), If(pe Is Nothing, ex.Message, pe.MessageText), 16)
             Return False
+        Finally
+            SyncLock gate
+                running = Nothing
+            End SyncLock
         End Try
     End Function
 

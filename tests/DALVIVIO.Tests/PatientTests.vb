@@ -1,0 +1,210 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' The patient window (Patient with PatientDetailsFirma and its tabs) on the sample patients of 02_schema.sql
+''' and the tab rows of 06_patient.sql; in name order 2 Beispiel, 4 Keller, 3 Meier, 1 Muster, 5 Weber.
+''' </summary>
+Public Class PatientTests
+    Implements IDisposable
+
+    Private ReadOnly db As New clsDB
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
+    End Sub
+
+    Private Shared Function Open_Patient(ByVal nr As Integer) As Patient
+        Dim f As New Patient
+        f.Show()
+        f.PatientNr = nr
+        Return f
+    End Function
+
+    Private Shared Sub Run_Private(ByVal o As Object, ByVal name As String, Optional ByVal e As EventArgs = Nothing)
+        o.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, {Nothing, If(e, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>Runs a call that shows a message box, answers it with result and returns its text.</summary>
+    Private Shared Function Answer(ByVal result As DialogResult, ByVal a As Action) As String
+        Dim msg As String = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm")
+                               If f Is Nothing Then Return
+                               t.Stop()
+                               msg = CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                               f.DialogResult = result
+                           End Sub
+        t.Start()
+        a()
+        t.Stop()
+        Return msg
+    End Function
+
+    Private Function Value(ByVal sql As String) As Object
+        db.Get_Tabledata("x", "", sql)
+        Return db.dsDaten.Tables(0).Rows(0)(0)
+    End Function
+
+    <Fact>
+    Public Sub Browsing_goes_through_the_patients_in_name_order_and_shows_the_name()
+        Dim f = Open_Patient(1)
+        Assert.Equal("1 Muster Anna Bern", f.Text)
+        f.tsbtnfirst.PerformClick()
+        Assert.Equal(2, f.PatientNr)
+        Assert.Equal("2 Beispiel Hans Zürich", f.Text)
+        Assert.Equal(f.Text, f.Label1.Text)
+        f.tsbtnnext.PerformClick()
+        Assert.Equal(4, f.PatientNr)
+        f.tsbtprev.PerformClick()
+        Assert.Equal(2, f.PatientNr)
+        f.tsbtnlast.PerformClick()
+        Assert.Equal(5, f.PatientNr)
+        f.tsbtnnext.PerformClick()
+        Assert.Equal(5, f.PatientNr)
+    End Sub
+
+    <Fact>
+    Public Sub Search_goes_to_the_first_match_and_keeps_the_patient_without_one()
+        Dim f = Open_Patient(1)
+        f.tstxtsuche.Text = "mei"
+        Run_Private(f, "tstxtsuche_KeyDown", New KeyEventArgs(Keys.Enter))
+        Assert.Equal(3, f.PatientNr)
+        f.tstxtsuche.Text = "Niemand"
+        Run_Private(f, "tstxtsuche_KeyDown", New KeyEventArgs(Keys.Enter))
+        Assert.Equal(3, f.PatientNr)
+    End Sub
+
+    <Fact>
+    Public Sub A_new_patient_is_made_from_the_template_which_stays()
+        Dim neu As Integer = db.Get_DBKey("privat")
+        Try
+            Dim f = Open_Patient(1)
+            f.tsbtnnew.PerformClick()
+            Assert.Equal(neu, f.PatientNr)
+            Assert.Equal(neu.ToString, f.PatientDetails1.txtnrprivat.Text)
+            Assert.Equal(True, Value("select aktiv from privat where nrprivat=" & neu))
+            Assert.Equal("", Value("select name from privat where nrprivat=0"))
+        Finally
+            db.Exec_SQL("delete from privat where nrprivat=@p0", neu)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Edits_are_saved_and_leaving_asks_first()
+        Dim f = Open_Patient(2)
+        Try
+            Assert.Equal("Herr", f.PatientDetails1.cbboxNrAnrede.Text)
+            Assert.Equal("Beispiel Treuhand GmbH", f.PatientDetails1.cbboxNRArbeitgeber.Text)
+            Assert.True(f.PatientDetails1.chklbAdresstyp.GetItemChecked(1))
+            Assert.False(f.PatientDetails1.HasChanges)
+            f.PatientDetails1.txtBemerkung.Text = "Nur nachmittags"
+            Assert.True(f.PatientDetails1.HasChanges)
+            Assert.Contains("speichern", Answer(DialogResult.Cancel, Sub() f.tsbtnnext.PerformClick()))
+            Assert.Equal(2, f.PatientNr)
+            Answer(DialogResult.Yes, Sub() f.tsbtnnext.PerformClick())
+            Assert.Equal(4, f.PatientNr)
+            Assert.Equal("Nur nachmittags", Value("select bemerkung from privat where nrprivat=2"))
+        Finally
+            db.Exec_SQL("update privat set bemerkung=@p0 where nrprivat=2", "Bitte morgens aufbieten")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Postcode_fills_an_empty_place_and_salutation_makes_the_letter_salutation()
+        Dim d = Open_Patient(1).PatientDetails1
+        d.txtPLZ.Text = "6900"
+        Run_Private(d, "txtPLZ_Leave")
+        Assert.Equal("Bern", d.txtOrt.Text)
+        d.txtOrt.Text = ""
+        Run_Private(d, "txtPLZ_Leave")
+        Assert.Equal("Lugano", d.txtOrt.Text)
+        Assert.Equal("TI", d.cbtxtboxKanton.Text)
+        d.txtOrt.Text = ""
+        d.txtPLZ.Text = "0000"
+        Run_Private(d, "txtPLZ_Leave")
+        Assert.Equal("", d.txtOrt.Text)
+
+        d.cbboxNrAnrede.SelectedValue = 1
+        Assert.Equal(2, d.cbboxGeschlecht.SelectedValue)
+        d.cbboxNRTitel.SelectedValue = 1
+        Run_Private(d, "cbboxNrAnrede_Leave")
+        Assert.Equal("Sehr geehrter Herr Dr. Muster", d.txtBriefanrede.Text)
+        d.HasChanges = False
+    End Sub
+
+    <Fact>
+    Public Sub Contact_persons_are_shown_added_and_saved()
+        Dim grid = Open_Patient(2).PatientDetails1.ClsStammdaten_flat1
+        Dim neu As Integer = db.Get_DBKey("padm_ansprechpartner")
+        Try
+            Assert.Equal(1, grid.DataGridView1.Rows.Count)
+            grid.ToolStripButton1.PerformClick()
+            grid.ToolStripButton1.PerformClick()
+            Dim t = CType(CType(grid.DataGridView1.DataSource, BindingSource).DataSource, DataTable)
+            Assert.Equal({neu, neu + 1}, {CInt(t.Rows(1)(0)), CInt(t.Rows(2)(0))})
+            Assert.Equal(2, t.Rows(2)("nrprivat"))
+            Assert.Equal(True, t.Rows(2)("aktiv"))
+            grid.HasChanges = False
+            Assert.Equal(1, grid.DataGridView1.Rows.Count)
+            grid.ToolStripButton1.PerformClick()
+            t.Rows(1)("name") = "Neu"
+            Assert.True(grid.HasChanges)
+            grid.ToolStripButton2.PerformClick()
+            Assert.False(grid.HasChanges)
+            Assert.Equal(2, grid.DataGridView1.Rows.Count)
+            Assert.Equal("Neu", Value("select name from padm_ansprechpartner where nrprivat=2 and nransprechpartner=" & neu))
+        Finally
+            db.Exec_SQL("delete from padm_ansprechpartner where nransprechpartner>=@p0", neu)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Imaging_writes_the_ini_file_or_names_the_missing_fields()
+        Dim ini As String = Path.Combine(db.Get_Option(9998), "2.ini")
+        Try
+            Dim f = Open_Patient(2)
+            Assert.True(f.tsbtnVTX.Available)
+            f.tsbtnVTX.PerformClick()
+            Dim text As String = File.ReadAllText(ini)
+            Assert.Contains("PATID=2", text)
+            Assert.Contains("LASTNAME=Beispiel", text)
+            Assert.Contains("SEX=M", text)
+            f.PatientNr = 0
+            Assert.Contains("Pflichtfelder", Answer(DialogResult.OK, Sub() f.btnVTX.PerformClick()))
+
+            db.Exec_SQL("update optionen set wert='' where nroption=9999")
+            f = Open_Patient(2)
+            Assert.False(f.tsbtnVTX.Available)
+            Assert.False(f.btnVTX.Visible)
+        Finally
+            db.Exec_SQL("update optionen set wert='/bin/true' where nroption=9999")
+            File.Delete(ini)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Tabs_show_the_patients_rows_and_save_with_the_patient()
+        Dim f = Open_Patient(2)
+        Try
+            Assert.Equal(2, f.PatientAbrechnung1.DataGridView1.Rows.Count)
+            Assert.Equal(1, f.Behandlung1.DataGridView1.Rows.Count)
+            Assert.Equal(1, f.Finanzen1.DataGridView1.Rows.Count)
+            Assert.Equal(0, f.Recall1.DataGridView1.Rows.Count)
+            Assert.False(f.SuperTabControl1.Tabs("Dokumente").Visible)
+
+            f.Recall1.SetValues(#1/15/2030#, 2, 7)
+            Assert.True(f.Recall1.HasChanges)
+            f.tsbtnSave.PerformClick()
+            Assert.False(f.Recall1.HasChanges)
+            Assert.Equal(7, Value("select nrbehandler from recall where nrprivat=2 and datum='2030-01-15'"))
+            f.PatientNr = 1
+            Assert.Equal(1, f.Recall1.DataGridView1.Rows.Count)
+        Finally
+            db.Exec_SQL("delete from recall where nrprivat=2")
+        End Try
+    End Sub
+End Class
