@@ -5,7 +5,7 @@ Public Class frmMain
     Public Sub New()
         Me.Text = Globals.Productname
         Me.IsMdiContainer = True
-        Me.WindowState = FormWindowState.Maximized
+        Me.Size = New Size(1200, 850)
         Dim menu As New MenuStrip
         Dim fenster As New ToolStripMenuItem("Fenster")
         fenster.DropDownItems.Add("Patienten", Nothing, Sub() Open_Child(New Patient))

@@ -4,10 +4,6 @@
 -- getdate(): the current local date and time
 CREATE FUNCTION getdate() RETURNS timestamp LANGUAGE sql STABLE AS 'SELECT localtimestamp';
 
--- isnull(value, replacement)
-CREATE FUNCTION isnull(anycompatible, anycompatible) RETURNS anycompatible LANGUAGE sql IMMUTABLE
-	AS 'SELECT coalesce($1, $2)';
-
 -- string + string (name+vorname+ort); NULL when a part is NULL, as in SQL Server
 CREATE OPERATOR + (LEFTARG = text, RIGHTARG = text, FUNCTION = textcat);
 

@@ -133,6 +133,8 @@ Namespace FastReport
                 Dim pc As New Global.FastReport.Preview.PreviewControl With {.Dock = DockStyle.Fill}
                 f.Controls.Add(pc)
                 pc.ShowPages(_pages)
+                f.KeyPreview = True
+                AddHandler f.KeyDown, Sub(s, e) If e.KeyCode = Keys.Escape Then f.Close()
                 f.ShowDialog()
             End Using
         End Sub
