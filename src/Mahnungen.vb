@@ -435,7 +435,7 @@ Public Class Mahnungen
     Private Sub DruckenToolStrip2MenuItem_Click(sender As Object, e As EventArgs) Handles DruckenToolStrip2MenuItem.Click
     End Sub
 
-    Private Sub tsbtnquit_Click(sender As Object, e As EventArgs) Handles tsbtnquit.Click
+    Private Sub tsbtnquit_Click(sender As Object, e As EventArgs) Handles tsbtnquit.Click, BeendenToolStripMenuItem.Click
         Me.Close()
     End Sub
 End Class

@@ -4,6 +4,47 @@
 ''' </summary>
 Public Class KrankengeschichteTests
 
+    ''' <summary>Runs a call that shows a message box, answers it with result and returns its text.</summary>
+    Friend Shared Function Answer(ByVal result As DialogResult, ByVal a As Action) As String
+        Dim msg As String = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm")
+                               If f Is Nothing Then Return
+                               t.Stop()
+                               msg = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                               f.DialogResult = result
+                           End Sub
+        t.Start()
+        a()
+        t.Dispose()
+        Return msg
+    End Function
+
+    ''' <summary>Writes the rows loaded into db back as they were.</summary>
+    Friend Shared Sub Restore(ByVal db As clsDB)
+        For Each dr As DataRow In db.dsDaten.Tables(0).Rows
+            dr.SetModified()
+        Next
+        db.Update_Data()
+    End Sub
+
+    ''' <summary>Patient 1's history in a shown form, its newest entry (2 Dentalhygiene) selected.</summary>
+    Private Shared Function Open_KG(ByVal f As Form) As Krankengeschichte
+        Dim kg As New Krankengeschichte With {.Dock = DockStyle.Fill}
+        f.Controls.Add(kg)
+        f.Show()
+        kg.Patientnr = 1
+        kg.C1KG.Bookmark = 0
+        Return kg
+    End Function
+
+    Private Shared Function Eintrag2() As clsDB
+        Dim db As New clsDB
+        db.Get_Tabledata("kg", "where nrkg=2")
+        Return db
+    End Function
+
     <Fact>
     Public Sub A_saved_entry_appears_first_in_the_patients_history()
         Dim f As New Form
@@ -30,6 +71,65 @@ Public Class KrankengeschichteTests
         Finally
             f.Close()
             Call New clsDB().Exec_SQL("delete from kg where nrkg=@p0", neu)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Editing_an_entry_loads_it_and_saves_the_change_in_place()
+        Dim f As New Form
+        Dim alt = Eintrag2()
+        Try
+            Dim kg = Open_KG(f)
+            kg.txtBeschreibung.Text = ""
+            kg.EintragBearbeitenToolStripMenuItem.PerformClick()
+            Assert.Equal("Dentalhygiene", kg.txtBeschreibung.Text)
+            Assert.Equal("Änderungen speichern", kg.btnSave.Text)
+
+            kg.txtBemerkung.Text = "Zahnfleisch ruhig"
+            kg.btnSave.PerformClick()
+
+            Assert.Equal("Speichern", kg.btnSave.Text)
+            Assert.Equal("", kg.txtBemerkung.Text)
+            Assert.Equal(2, kg.C1KG.Splits(0).Rows.Count)
+            Dim neu = Eintrag2().dsDaten.Tables(0).Rows(0)
+            Assert.Equal("Zahnfleisch ruhig", neu("bemerkung"))
+            Assert.Equal("Dentalhygiene", neu("beschreibung"))
+        Finally
+            f.Close()
+            Restore(alt)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Deleting_an_entry_asks_and_marks_it_inactive()
+        Dim f As New Form
+        Dim alt = Eintrag2()
+        Try
+            Dim kg = Open_KG(f)
+            Assert.Equal("Eintrag wirklich löschen?", Answer(DialogResult.No, Sub() kg.EintragLöschenToolStripMenuItem.PerformClick()))
+            Assert.True(CBool(Eintrag2().dsDaten.Tables(0).Rows(0)("aktiv")))
+
+            Answer(DialogResult.Yes, Sub() kg.EintragLöschenToolStripMenuItem.PerformClick())
+            Assert.False(CBool(Eintrag2().dsDaten.Tables(0).Rows(0)("aktiv")))
+            Assert.False(CBool(kg.C1KG.Columns("aktiv").CellValue(0)))
+        Finally
+            f.Close()
+            Restore(alt)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub The_toolbar_button_empties_the_fields()
+        Dim f As New Form
+        Try
+            Dim kg = Open_KG(f)
+            Assert.Equal("Zahnfleisch leicht gereizt", kg.txtBemerkung.Text)
+            kg.ToolStripButton1.PerformClick()
+            Assert.Equal("", kg.txtBeschreibung.Text)
+            Assert.Equal("", kg.txtBemerkung.Text)
+            Assert.Equal(Today, kg.dtDatum.Value.Date)
+        Finally
+            f.Close()
         End Try
     End Sub
 

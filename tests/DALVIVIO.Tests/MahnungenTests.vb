@@ -27,11 +27,6 @@ Public Class MahnungenTests
         Return db.Get_Tabledata("faktura", "where nrfaktura=" & nr).Tables(0).Rows(0)
     End Function
 
-    Private Shared Sub Stufe_zuruecknehmen(nr As Integer, stufe As Integer)
-        Dim db As New clsDB
-        db.Exec_SQL("update faktura set mahndatum" & stufe & "=null, mahnfaelligkeit" & stufe & "=null, mahngebuehr" & stufe & "=0 where nrfaktura=@p0", nr)
-    End Sub
-
     Private Function Gedruckt() As String()
         If Not Directory.Exists(drucker) Then Return {}
         Return Directory.GetFiles(drucker, "*.pdf").Select(Function(f) File.ReadAllText(f, Text.Encoding.GetEncoding(28591))).ToArray
@@ -41,8 +36,25 @@ Public Class MahnungenTests
         Return Enumerable.Range(0, g.Splits(0).Rows.Count).Select(Function(i) CInt(g.Columns("nrfaktura").CellValue(i))).ToList
     End Function
 
+    Private Shared Function Sichern(ParamArray nrs() As Integer) As clsDB
+        Dim db As New clsDB
+        db.Get_Tabledata("faktura", "where nrfaktura in (" & String.Join(",", nrs) & ")")
+        Return db
+    End Function
+
+    ''' <summary>Right-clicks the invoice's row, which selects it, and opens the grid's context menu.</summary>
+    Private Shared Sub Rechtsklick(g As C1.Win.C1TrueDBGrid.C1TrueDBGrid, nr As Integer)
+        Dim y = g.GetRowDisplayRectangle(Rechnungen(g).IndexOf(nr), False).Top + 2
+        g.CurrentCell = Nothing
+        g.GetType.GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New MouseEventArgs(MouseButtons.Right, 1, 5, y, 0)})
+        Assert.Equal(nr, CInt(g.Columns("nrfaktura").Value))
+        g.ContextMenuStrip.Show(g, 5, y)
+        g.ContextMenuStrip.Close()
+    End Sub
+
     <Fact>
     Public Sub Printing_a_first_reminder_from_the_list_prints_it_books_it_and_drops_it_from_the_list()
+        Dim alt = Sichern(1)
         Dim f As New Mahnungen
         Try
             f.Show()
@@ -67,8 +79,92 @@ Public Class MahnungenTests
             Assert.Contains("190.50", pdf)
         Finally
             f.Close()
-            Stufe_zuruecknehmen(1, 1)
+            KrankengeschichteTests.Restore(alt)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub A_reminder_run_asks_then_reminds_every_listed_invoice_without_a_stop()
+        Dim alt = Sichern(1, 2)
+        Dim f As New Mahnungen
+        Try
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal({1, 2}, Rechnungen(f.C1Mahnungen1).OrderBy(Function(n) n))
+
+            Assert.Equal("Alle Mahnungen drucken und verbuchen?", KrankengeschichteTests.Answer(DialogResult.Yes, Sub() f.tsbtnMahnlauf1.PerformClick()))
+
+            ' 2 has a reminder stop: neither printed nor booked, it stays listed
+            Assert.Equal({2}, Rechnungen(f.C1Mahnungen1))
+            Assert.Contains("Rechnung Nr. 1", Assert.Single(Gedruckt()))
+            Assert.Equal(Today, CDate(Faktura(1)("mahndatum1")).Date)
+            Assert.True(IsDBNull(Faktura(2)("mahndatum1")))
+        Finally
+            f.Close()
+            KrankengeschichteTests.Restore(alt)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub The_context_menu_sets_or_removes_the_reminder_stop_whichever_is_not_set()
+        Dim alt = Sichern(1)
+        Dim f As New Mahnungen
+        Try
+            f.Show()
+            Application.DoEvents()
+            Rechtsklick(f.C1Mahnungen1, 1)
+            Assert.True(f.MahnstopSetzenToolStripMenuItem.Available)
+            Assert.False(f.MahnstopEntfernenToolStripMenuItem.Available)
+            f.MahnstopSetzenToolStripMenuItem.PerformClick()
+            Assert.True(CBool(Faktura(1)("mahnstop")))
+
+            Rechtsklick(f.C1Mahnungen1, 1)
+            Assert.False(f.MahnstopSetzenToolStripMenuItem.Available)
+            Assert.True(f.MahnstopEntfernenToolStripMenuItem.Available)
+            f.MahnstopEntfernenToolStripMenuItem.PerformClick()
+            Assert.False(CBool(Faktura(1)("mahnstop")))
+        Finally
+            f.Close()
+            KrankengeschichteTests.Restore(alt)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Resetting_a_stage_shows_the_invoice_selected_one_stage_earlier()
+        Dim alt = Sichern(5)
+        Dim f As New Mahnungen
+        Try
+            f.Show()
+            Application.DoEvents()
+            Dim grids = {f.C1Mahnungen1, f.C1Mahnungen2, f.C1Mahnungen3, f.C1Mahnungen4}
+            Dim menus = {Nothing, f.MahnstufeZurücksetzen2ToolStripMenuItem, f.MahnstufeZurücksetzen3ToolStripMenuItem, f.MahnstufeZurücksetzen4ToolStripMenuItem}
+            Rechtsklick(f.C1Mahnungen4, 5)
+            ' invoice 5 (third reminder) walks back to the first list; each reset acts on the row the last one selected
+            For stufe = 3 To 1 Step -1
+                Dim item = menus(stufe)
+                Assert.Equal("Mahnstufe zurücksetzen?", KrankengeschichteTests.Answer(DialogResult.Yes, Sub() item.PerformClick()))
+                Dim rg = Faktura(5)
+                Assert.True(IsDBNull(rg("mahndatum" & stufe)) AndAlso IsDBNull(rg("mahnfaelligkeit" & stufe)))
+                Assert.Equal(0D, CDec(rg("mahngebuehr" & stufe)))
+                Assert.DoesNotContain(5, Rechnungen(grids(stufe)))
+                Assert.Equal(5, CInt(grids(stufe - 1).Columns("nrfaktura").Value))
+            Next
+        Finally
+            f.Close()
+            KrankengeschichteTests.Restore(alt)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Quit_closes_the_window_from_the_toolbar_and_the_menu()
+        Dim f As New Mahnungen
+        f.Show()
+        f.tsbtnquit.PerformClick()
+        Assert.True(f.IsDisposed)
+        f = New Mahnungen
+        f.Show()
+        f.BeendenToolStripMenuItem.PerformClick()
+        Assert.True(f.IsDisposed)
     End Sub
 
     <Fact>
@@ -76,6 +172,7 @@ Public Class MahnungenTests
         Dim db As New clsDB
         Dim vorlage = Path.Combine(db.Get_Option(100), "Mahnung2.frx")
         File.Delete(vorlage)
+        Dim alt = Sichern(3)
         Try
             Rg_Funktionen.Mahnung("3", 2, False, False)
             Assert.True(File.Exists(vorlage))
@@ -86,7 +183,7 @@ Public Class MahnungenTests
             Assert.Equal(Today.AddDays(20), CDate(rg("mahnfaelligkeit2")).Date)
             Assert.Equal(10D, CDec(rg("mahngebuehr1")))
         Finally
-            Stufe_zuruecknehmen(3, 2)
+            KrankengeschichteTests.Restore(alt)
         End Try
     End Sub
 
