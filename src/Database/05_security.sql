@@ -33,6 +33,6 @@ returns void language sql as $$
     delete from securityobjects where securityobjectkey = $1
 $$;
 
--- Sample: the report window's "Design" box is locked for client 1.
+-- Sample: the report window's "Design" box is locked for client 2 (client 1, the program's, keeps it).
 insert into securityobjects (securityobjectkey, mandantnr, formularname, myobject, mysecurityobjectname, myobjecttype, readonly, myremove)
-values (1, 1, 'frmAuswertung', 'CheckBox1', '', 'CheckBox', true, false);
+values (1, 2, 'frmAuswertung', 'CheckBox1', '', 'CheckBox', true, false);

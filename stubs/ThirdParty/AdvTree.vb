@@ -1,7 +1,6 @@
-' Stand-in for DevComponents.AdvTree (DotNetBar's tree): a node with Text, Tag and child Nodes.
+' Stand-in for DevComponents.AdvTree (DotNetBar's tree): a node with Tag and child Nodes.
 Namespace DevComponents.AdvTree
     Public Class Node
-        Public Property Text As String = ""
         Public Property Tag As Object
         Public ReadOnly Property Nodes As New NodeCollection
     End Class

@@ -39,7 +39,6 @@ Namespace C1.Win.C1TrueDBGrid
         Public ReadOnly Property PreviewInfo As New GridPreviewInfo
         Public ReadOnly Property PrintInfo As New GridPrintInfo
         Private ReadOnly m_columns As New C1DataColumnCollection(Me)
-        Private m_member As String = ""
 
         Public Sub New()
             AllowUserToAddRows = False
@@ -65,16 +64,8 @@ Namespace C1.Win.C1TrueDBGrid
             End Set
         End Property
 
-        ' A DataTable source with its own name as member is the table itself (DataGridView would look for a child list).
+        ' The callers bind a DataTable and name it as DataMember: kept out of the binding (DataGridView would look for a child list).
         Public Shadows Property DataMember As String
-            Get
-                Return m_member
-            End Get
-            Set(value As String)
-                m_member = value
-                If TypeOf DataSource Is DataSet Then MyBase.DataMember = value
-            End Set
-        End Property
 
         Public Shadows ReadOnly Property Columns As C1DataColumnCollection
             Get
@@ -111,7 +102,7 @@ Namespace C1.Win.C1TrueDBGrid
         ''' <summary>Commits pending edits to the data source and repaints.</summary>
         Public Shadows Sub Update()
             EndEdit()
-            If DataSource IsNot Nothing Then BindingContext(DataSource, MyBase.DataMember).EndCurrentEdit()
+            If DataSource IsNot Nothing Then BindingContext(DataSource).EndCurrentEdit()
             Invalidate()
         End Sub
 
@@ -141,7 +132,7 @@ Namespace C1.Win.C1TrueDBGrid
         Friend Function FindColumn(key As Object) As DataGridViewColumn
             If TypeOf key Is String Then
                 For Each c As DataGridViewColumn In MyBase.Columns
-                    If String.Equals(c.DataPropertyName, key, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(c.Name, key, StringComparison.OrdinalIgnoreCase) Then Return c
+                    If String.Equals(c.DataPropertyName, key, StringComparison.OrdinalIgnoreCase) Then Return c
                 Next
                 For Each c As DataGridViewColumn In MyBase.Columns
                     If String.Equals(c.HeaderText, key, StringComparison.OrdinalIgnoreCase) Then Return c
@@ -174,11 +165,6 @@ Namespace C1.Win.C1TrueDBGrid
         Friend Sub New(g As C1TrueDBGrid, c As DataGridViewColumn)
             grid = g : col = c
         End Sub
-        Public ReadOnly Property DataField As String
-            Get
-                Return col.DataPropertyName
-            End Get
-        End Property
         Public Property Caption As String
             Get
                 Return col.HeaderText
@@ -196,8 +182,7 @@ Namespace C1.Win.C1TrueDBGrid
             End Get
             Set(v As Object)
                 If grid.Bookmark < 0 Then Return
-                Dim drv As DataRowView = TryCast(grid.Rows(grid.Bookmark).DataBoundItem, DataRowView)
-                If drv IsNot Nothing Then drv.Row(col.DataPropertyName) = If(v, DBNull.Value) Else grid.Rows(grid.Bookmark).Cells(col.Index).Value = v
+                CType(grid.Rows(grid.Bookmark).DataBoundItem, DataRowView).Row(col.DataPropertyName) = If(v, DBNull.Value)
             End Set
         End Property
         Public Function CellValue(row As Integer) As Object

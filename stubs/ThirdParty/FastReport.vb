@@ -31,24 +31,20 @@ Namespace FastReport
             _params(name) = value
         End Sub
 
-        Public Sub RegisterData(data As DataSet, Optional name As String = "")
-            For Each t As DataTable In data.Tables : RegisterData(t, t.TableName) : Next
-        End Sub
-
-        Public Sub RegisterData(data As DataTable, name As String)
-            _data(name) = New Global.FastReport.Data.DataSourceBase With {.Table = data}
+        Public Sub RegisterData(data As DataSet)
+            For Each t As DataTable In data.Tables : _data(t.TableName) = New Global.FastReport.Data.DataSourceBase With {.Table = t} : Next
         End Sub
 
         Public Function GetDataSource(name As String) As Global.FastReport.Data.DataSourceBase
             Return If(_data.ContainsKey(name), _data(name), Nothing)
         End Function
 
-        Public Function Prepare() As Boolean
+        Public Sub Prepare()
             _pages = New List(Of String)
             For Each page In _frx.Root.Elements("ReportPage")
                 Dim head As New List(Of String), body As New List(Of String), foot As New List(Of String)
                 For Each band In page.Elements
-                    Render(band, If(band.Name.LocalName = "PageHeaderBand", head, If(band.Name.LocalName = "PageFooterBand", foot, body)), New Dictionary(Of String, DataRow))
+                    Render(band, If(band.Name.LocalName = "PageHeaderBand", head, If(band.Name.LocalName = "PageFooterBand", foot, body)))
                 Next
                 Dim size = Math.Max(1, PageLines - head.Count - foot.Count), first = _pages.Count
                 For i = 0 To Math.Max(0, body.Count - 1) Step size
@@ -59,43 +55,26 @@ Namespace FastReport
                 Next
             Next
             If _pages.Count = 0 Then _pages.Add("")
-            Return True
-        End Function
-
-        ' Lines of a band: its TextObjects grouped by Top, placed by Left; a DataBand once per row
-        ' (its DataHeaderBand/DataFooterBand once before/after the rows).
-        Private Sub Render(band As XElement, lines As List(Of String), rows As Dictionary(Of String, DataRow))
-            If Not band.Name.LocalName.EndsWith("Band") Then Return
-            Dim src = CStr(band.Attribute("DataSource"))
-            If band.Name.LocalName = "DataBand" AndAlso src IsNot Nothing Then
-                Dim ds = GetDataSource(src)
-                If ds Is Nothing Then Return
-                For Each h In band.Elements("DataHeaderBand") : RenderObjects(h, lines, rows) : Next
-                For Each r As DataRow In ds.Table.Rows
-                    Dim inner As New Dictionary(Of String, DataRow)(rows, StringComparer.OrdinalIgnoreCase)
-                    inner(src) = r
-                    RenderObjects(band, lines, inner)
-                Next
-                For Each h In band.Elements("DataFooterBand") : RenderObjects(h, lines, rows) : Next
-            Else
-                RenderObjects(band, lines, rows)
-            End If
         End Sub
 
-        Private Sub RenderObjects(band As XElement, lines As List(Of String), rows As Dictionary(Of String, DataRow))
-            Dim objs = band.Elements("TextObject").GroupBy(Function(o) Num(o, "Top")).OrderBy(Function(g) g.Key)
-            For Each g In objs
+        ' Lines of a band: its TextObjects grouped by Top, placed by Left; a DataBand once per row of its DataSource.
+        Private Sub Render(band As XElement, lines As List(Of String))
+            If band.Name.LocalName <> "DataBand" Then RenderObjects(band, lines, "", Nothing) : Return
+            Dim src = CStr(band.Attribute("DataSource")), ds = GetDataSource(src)
+            If ds Is Nothing Then Return
+            For Each r As DataRow In ds.Table.Rows : RenderObjects(band, lines, src, r) : Next
+        End Sub
+
+        Private Sub RenderObjects(band As XElement, lines As List(Of String), src As String, row As DataRow)
+            For Each g In band.Elements("TextObject").GroupBy(Function(o) Num(o, "Top")).OrderBy(Function(x) x.Key)
                 Dim line As New StringBuilder
                 For Each o In g.OrderBy(Function(x) Num(x, "Left"))
                     Dim col = CInt(Num(o, "Left") / 7)
                     If line.Length > 0 Then line.Append(" "c)
                     If col > line.Length Then line.Append(" "c, col - line.Length)
-                    line.Append(Expand(CStr(o.Attribute("Text")), rows))
+                    line.Append(Expand(CStr(o.Attribute("Text")), src, row))
                 Next
                 lines.AddRange(line.ToString.Replace(vbCrLf, vbLf).Split(ChrW(10)))
-            Next
-            For Each child In band.Elements.Where(Function(c) c.Name.LocalName <> "DataHeaderBand" AndAlso c.Name.LocalName <> "DataFooterBand")
-                Render(child, lines, rows)
             Next
         End Sub
 
@@ -105,17 +84,21 @@ Namespace FastReport
             Return v
         End Function
 
-        ' [Param] -> parameter value; [Table.Column] -> column of the table's current (or first) row.
-        Private Function Expand(text As String, rows As Dictionary(Of String, DataRow)) As String
+        ' [Param] -> parameter value; [Table.Column] -> column of the band's row of that table (or its first row).
+        Private Function Expand(text As String, src As String, row As DataRow) As String
             Return Regex.Replace(If(text, ""), "\[([^\[\]]+)\]",
                 Function(m)
                     Dim key = m.Groups(1).Value
                     If key.EndsWith("#") Then Return m.Value
-                    If _params.ContainsKey(key) Then Return CStr(If(_params(key), "").ToString)
+                    If _params.ContainsKey(key) Then Return If(_params(key), "").ToString
                     Dim dot = key.IndexOf("."c)
                     If dot < 0 Then Return ""
                     Dim tbl = key.Substring(0, dot), colname = key.Substring(dot + 1), r As DataRow = Nothing
-                    If Not rows.TryGetValue(tbl, r) AndAlso _data.ContainsKey(tbl) AndAlso _data(tbl).Table.Rows.Count > 0 Then r = _data(tbl).Table.Rows(0)
+                    If String.Equals(tbl, src, StringComparison.OrdinalIgnoreCase) Then
+                        r = row
+                    ElseIf _data.ContainsKey(tbl) AndAlso _data(tbl).Table.Rows.Count > 0 Then
+                        r = _data(tbl).Table.Rows(0)
+                    End If
                     If r Is Nothing OrElse Not r.Table.Columns.Contains(colname) Then Return ""
                     Return r(colname).ToString
                 End Function)
@@ -127,7 +110,6 @@ Namespace FastReport
         End Sub
 
         Public Sub ShowPrepared()
-            If _pages Is Nothing Then Prepare()
             If Preview IsNot Nothing Then Preview.ShowPages(_pages) : Return
             Using f As New Form With {.Text = "Vorschau", .Size = New Size(800, 700), .StartPosition = FormStartPosition.CenterScreen}
                 Dim pc As New Global.FastReport.Preview.PreviewControl With {.Dock = DockStyle.Fill}
@@ -140,7 +122,6 @@ Namespace FastReport
         End Sub
 
         Public Sub Export(export As Global.FastReport.Export.Pdf.PDFExport, fileName As String)
-            If _pages Is Nothing Then Prepare()
             WritePdf(_pages, fileName)
         End Sub
 
@@ -156,8 +137,8 @@ Namespace FastReport
             WritePdf(_pages, target)
         End Sub
 
-        ' Edits the .frx text; Save writes the file and reloads it. Returns whether it was saved.
-        Public Function Design() As Boolean
+        ' Edits the .frx text; Save writes the file.
+        Public Sub Design()
             Using f As New Form With {.Text = "Berichtsdesign - " & _file, .Size = New Size(800, 700), .StartPosition = FormStartPosition.CenterScreen}
                 Dim box As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Dock = DockStyle.Fill,
                     .Font = New Font(FontFamily.GenericMonospace, 9), .Text = File.ReadAllText(_file)}
@@ -176,20 +157,13 @@ Namespace FastReport
                                            File.WriteAllText(_file, box.Text)
                                            f.DialogResult = DialogResult.OK
                                        End Sub
-                If f.ShowDialog() <> DialogResult.OK Then Return False
+                f.ShowDialog()
             End Using
-            Load(_file)
-            Return True
-        End Function
+        End Sub
 
         ' A plain PDF: one A4 page per text page, Helvetica 10pt, hand-written objects and xref.
         Private Shared Sub WritePdf(pages As List(Of String), fileName As String)
-            Dim enc As Encoding
-            Try
-                enc = Encoding.GetEncoding(1252)
-            Catch
-                enc = Encoding.GetEncoding(28591)
-            End Try
+            Dim enc = Encoding.GetEncoding(1252)
             Dim objs As New List(Of String) From {"<< /Type /Catalog /Pages 2 0 R >>", "",
                 "<< /Type /Font /Subtype /Type1 /BaseFont /Helvetica /Encoding /WinAnsiEncoding >>"}
             Dim kids As New List(Of String)
@@ -244,7 +218,7 @@ Namespace FastReport.Export.Pdf
 End Namespace
 
 Namespace FastReport.Preview
-    ' Shows the prepared text pages read-only; Text is the shown text.
+    ' Shows the prepared text pages read-only.
     Public Class PreviewControl
         Inherits UserControl
         Private ReadOnly _box As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both,
@@ -258,17 +232,8 @@ Namespace FastReport.Preview
             Controls.Add(_box)
         End Sub
 
-        Public Overrides Property Text As String
-            Get
-                Return _box.Text
-            End Get
-            Set(value As String)
-                _box.Text = value
-            End Set
-        End Property
-
         Friend Sub ShowPages(pages As List(Of String))
-            Text = String.Join(vbCrLf, pages.Select(Function(p, i) "--- Seite " & (i + 1) & " / " & pages.Count & " ---" & vbCrLf & p))
+            _box.Text = String.Join(vbCrLf, pages.Select(Function(p, i) "--- Seite " & (i + 1) & " / " & pages.Count & " ---" & vbCrLf & p))
         End Sub
     End Class
 End Namespace

@@ -42,64 +42,41 @@ Namespace PropertyGridEx
         Public Property Category As String
         Public Property Description As String
         Public Property Visible As Boolean
-        ''' <summary>Values offered in a drop-down list: an array or list, or a DataTable (its first column).</summary>
+        ''' <summary>Values offered in a drop-down list (an array).</summary>
         Public Property Datasource As Object
         Public Property IsDropdownResizable As Boolean
     End Class
 
+    ''' <summary>The items; as a type descriptor it offers the visible ones as its properties.</summary>
     Public Class CustomPropertyCollection
-        Inherits CollectionBase
-        Implements ICustomTypeDescriptor
+        Inherits CustomTypeDescriptor
+        Private ReadOnly list As New List(Of CustomProperty)
 
         Default Public ReadOnly Property Item(index As Integer) As CustomProperty
             Get
-                Return CType(List(index), CustomProperty)
+                Return list(index)
             End Get
         End Property
+        Public ReadOnly Property Count As Integer
+            Get
+                Return list.Count
+            End Get
+        End Property
+        Public Sub Clear()
+            list.Clear()
+        End Sub
+        Public Sub Add(name As String, value As Object, [readOnly] As Boolean, category As String, description As String, visible As Boolean)
+            list.Add(New CustomProperty With {.Name = name, .Value = value, .IsReadOnly = [readOnly], .Category = category, .Description = description, .Visible = visible})
+        End Sub
 
-        Public Function Add(name As String, value As Object, [readOnly] As Boolean, category As String, description As String, visible As Boolean) As Integer
-            Return List.Add(New CustomProperty With {.Name = name, .Value = value, .IsReadOnly = [readOnly], .Category = category, .Description = description, .Visible = visible})
+        Public Overrides Function GetProperties(attributes() As Attribute) As PropertyDescriptorCollection
+            Return New PropertyDescriptorCollection(list.Where(Function(p) p.Visible).Select(Function(p) New CustomPropertyDescriptor(p)).ToArray())
         End Function
-
-        Public Function GetProperties(attributes() As Attribute) As PropertyDescriptorCollection Implements ICustomTypeDescriptor.GetProperties
-            Dim list As New List(Of PropertyDescriptor)
-            For Each p As CustomProperty In Me.List
-                If p.Visible Then list.Add(New CustomPropertyDescriptor(p))
-            Next
-            Return New PropertyDescriptorCollection(list.ToArray())
-        End Function
-        Public Function GetProperties() As PropertyDescriptorCollection Implements ICustomTypeDescriptor.GetProperties
+        Public Overrides Function GetProperties() As PropertyDescriptorCollection
             Return GetProperties(Nothing)
         End Function
-        Public Function GetPropertyOwner(pd As PropertyDescriptor) As Object Implements ICustomTypeDescriptor.GetPropertyOwner
+        Public Overrides Function GetPropertyOwner(pd As PropertyDescriptor) As Object
             Return Me
-        End Function
-        Public Function GetAttributes() As AttributeCollection Implements ICustomTypeDescriptor.GetAttributes
-            Return TypeDescriptor.GetAttributes(Me, True)
-        End Function
-        Public Function GetClassName() As String Implements ICustomTypeDescriptor.GetClassName
-            Return TypeDescriptor.GetClassName(Me, True)
-        End Function
-        Public Function GetComponentName() As String Implements ICustomTypeDescriptor.GetComponentName
-            Return TypeDescriptor.GetComponentName(Me, True)
-        End Function
-        Public Function GetConverter() As TypeConverter Implements ICustomTypeDescriptor.GetConverter
-            Return TypeDescriptor.GetConverter(Me, True)
-        End Function
-        Public Function GetDefaultEvent() As EventDescriptor Implements ICustomTypeDescriptor.GetDefaultEvent
-            Return Nothing
-        End Function
-        Public Function GetDefaultProperty() As PropertyDescriptor Implements ICustomTypeDescriptor.GetDefaultProperty
-            Return Nothing
-        End Function
-        Public Function GetEditor(editorBaseType As Type) As Object Implements ICustomTypeDescriptor.GetEditor
-            Return Nothing
-        End Function
-        Public Function GetEvents(attributes() As Attribute) As EventDescriptorCollection Implements ICustomTypeDescriptor.GetEvents
-            Return EventDescriptorCollection.Empty
-        End Function
-        Public Function GetEvents() As EventDescriptorCollection Implements ICustomTypeDescriptor.GetEvents
-            Return EventDescriptorCollection.Empty
         End Function
     End Class
 
@@ -108,7 +85,7 @@ Namespace PropertyGridEx
         Private ReadOnly prop As CustomProperty
 
         Public Sub New(p As CustomProperty)
-            MyBase.New(p.Name, New Attribute() {New CategoryAttribute(p.Category), New DescriptionAttribute(p.Description), New ReadOnlyAttribute(p.IsReadOnly)})
+            MyBase.New(p.Name, New Attribute() {New CategoryAttribute(p.Category), New DescriptionAttribute(p.Description)})
             prop = p
         End Sub
         Public Overrides ReadOnly Property ComponentType As Type
@@ -152,13 +129,10 @@ Namespace PropertyGridEx
     ''' <summary>Offers the Datasource values as the only choices of a text property.</summary>
     Friend Class ListConverter
         Inherits StringConverter
-        Private ReadOnly values As New List(Of Object)
+        Private ReadOnly values As ICollection
 
         Public Sub New(source As Object)
-            If TypeOf source Is DataTable Then source = CType(source, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r(0))
-            For Each v As Object In CType(source, IEnumerable)
-                values.Add(v)
-            Next
+            values = CType(source, ICollection)
         End Sub
         Public Overrides Function GetStandardValuesSupported(context As ITypeDescriptorContext) As Boolean
             Return True

@@ -39,7 +39,7 @@ Public Class AuswertungTests
     End Function
 
     Private Shared Function Preview(ByVal f As Form) As String
-        Return f.Controls.Find(If(TypeOf f Is frmreport, "PreviewControl1", "previewControl1"), True)(0).Text
+        Return f.Controls.Find(If(TypeOf f Is frmreport, "PreviewControl1", "previewControl1"), True)(0).Controls(0).Text
     End Function
 
     Private Shared Function Values(ByVal frm As frmAuswertung) As List(Of Object)
@@ -239,9 +239,8 @@ Public Class AuswertungTests
     End Sub
 
     <Fact>
-    Public Sub Opening_applies_security_and_closing_empties_the_layout_folder()
+    Public Sub Closing_empties_the_layout_folder()
         Dim frm = Open_Window()
-        Assert.False(frm.CheckBox1.Enabled)
         frm.Findnode("2")
         frm.Close()
         Assert.Empty(Directory.GetFiles(db.Get_Option(100)))

@@ -38,19 +38,19 @@ Public Class GlobalsTests
     Private Shared Function Tree() As NodeCollection
         Dim root As New Node With {.Tag = 1}
         Dim child As New Node With {.Tag = 2}
-        child.Nodes.Add(New Node With {.Tag = 3, .Text = "deep"})
+        child.Nodes.Add(New Node With {.Tag = 3})
         root.Nodes.Add(child)
-        Dim second As New Node With {.Tag = 3, .Text = "later"}
         Dim nodes As New NodeCollection
         nodes.Add(root)
-        nodes.Add(second)
+        nodes.Add(New Node With {.Tag = 3})
         Return nodes
     End Function
 
     <Fact>
     Public Sub FindNode_searches_depth_first_parent_before_children()
-        Assert.Equal("deep", Globals.FindNode(Tree(), 3, "").Text)
-        Assert.Equal("deep", AppGlobals.FindNodeByTag(Tree(), 3, "").Text)
+        Dim t = Tree()
+        Assert.Same(t(0).Nodes(0).Nodes(0), Globals.FindNode(t, 3, ""))
+        Assert.Same(t(0).Nodes(0).Nodes(0), AppGlobals.FindNodeByTag(t, 3, ""))
         Assert.Null(Globals.FindNode(Tree(), 9, ""))
         Assert.Null(AppGlobals.FindNodeByTag(New NodeCollection, 1, ""))
     End Sub

@@ -227,8 +227,9 @@ Public Class SecurityTests
     End Sub
 
     <Fact>
-    Public Sub Report_window_locks_its_design_box_from_the_sample_row()
+    Public Sub Report_window_locks_its_design_box_from_a_row_on_opening()
         If Globals.sec Is Nothing Then Globals.sec = New MySecurity
+        AddRow("frmAuswertung", "CheckBox1", "", "CheckBox", True, False)
         Dim f As New frmAuswertung
         Try
             f.Show()
@@ -236,6 +237,9 @@ Public Class SecurityTests
             Assert.True(f.CheckBox4.Enabled)
         Finally
             f.Dispose()
+            Using db As New clsDB
+                db.Exec_SQL("delete from securityobjects where formularname = 'frmAuswertung' and mandantnr = 1")
+            End Using
         End Try
     End Sub
 End Class
