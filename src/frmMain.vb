@@ -19,6 +19,11 @@ Public Class frmMain
     End Sub
 
     Public Sub Open_Child(ByVal f As Form)
+        ' Mono sizes an empty ToolStripTextBox by its text, so the search boxes (100 wide in the designers)
+        ' would stay zero wide.
+        For Each box As ToolStripTextBox In f.Controls.OfType(Of ToolStrip).SelectMany(Function(t) t.Items.OfType(Of ToolStripTextBox))
+            box.TextBox.MinimumSize = New Size(100, 0)
+        Next
         f.MdiParent = Me
         f.Show()
     End Sub
