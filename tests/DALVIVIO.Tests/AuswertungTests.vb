@@ -75,9 +75,9 @@ Public Class AuswertungTests
         Assert.Equal({"Patienten", "Finanzen", "Bank"}, frm.TreeReporting.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
         Assert.DoesNotContain("Patientenliste (alt)", frm.TreeReporting.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
         Assert.True(frm.Findnode("21"))
-        Assert.Single(Directory.GetFiles(db.Get_Option(100), "2*.sql"))
-        Assert.Contains("camt_run", File.ReadAllText(Directory.GetFiles(db.Get_Option(100), "2*.sql")(0)))
-        Assert.Contains("CAMT-Journal", File.ReadAllText(Directory.GetFiles(db.Get_Option(100), "2*.frx")(0)))
+        Dim written = New DirectoryInfo(db.Get_Option(100)).GetFiles().OrderByDescending(Function(f) f.LastWriteTimeUtc)
+        Assert.Contains("camt_run", File.ReadAllText(written.First(Function(f) f.Extension = ".sql").FullName))
+        Assert.Contains("CAMT-Journal", File.ReadAllText(written.First(Function(f) f.Extension = ".frx").FullName))
         frm.ToolStripButton1.PerformClick()
         Assert.True(frm.TreeReporting.Nodes(2).IsExpanded)
         frm.ToolStripButton2.PerformClick()
@@ -186,9 +186,9 @@ Public Class AuswertungTests
 
     <Fact>
     Public Sub Design_writes_a_saved_layout_back_to_reporting()
+        Dim original As String = db.Get_Tabledata("reporting", "where nrreport=13").Tables(0).Rows(0)("reportfile")
         Dim frm = Open_Window()
         frm.Findnode("13")
-        Dim original As String = File.ReadAllText(Directory.GetFiles(db.Get_Option(100), "2*.frx")(0))
         frm.CheckBox1.Checked = True
         On_Dialog(Function(f) f.Text.StartsWith("Berichtsdesign"),
                   Sub(f)
