@@ -207,4 +207,18 @@ Public Class PatientTests
             db.Exec_SQL("delete from recall where nrprivat=2")
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Projektabrechnung_renames_and_hides_tabs()
+        Globals.Applicationtype = Globals.ApplicationTypes.Projektabrechnung
+        Try
+            Dim f = Open_Patient(2)
+            Assert.Equal("Projekte", f.SuperTabControl1.Tabs("Behandlungen").Text)
+            Assert.False(f.SuperTabControl1.Tabs("Recall").Visible)
+            Assert.False(f.SuperTabControl1.Tabs("Abrechnung").Visible)
+            Assert.Equal("Name/Firma", f.PatientDetails1.lblName.Text)
+        Finally
+            Globals.Applicationtype = Nothing
+        End Try
+    End Sub
 End Class
