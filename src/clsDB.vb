@@ -91,9 +91,13 @@ Public Class clsDB
     End Function
 
     ''' <summary>The next free key of a table: one above the highest value of its key column.</summary>
+    ''' <remarks>dsDaten and the table that Update_Data writes stay as they are.</remarks>
     Public Function Get_DBKey(ByVal Tablename As String) As Integer
-        Get_Tabledata(Tablename, "where 1=0")
-        Return Get_Value("select coalesce(max(" & dsDaten.Tables(0).Columns(0).ColumnName & "),0)+1 from " & Tablename)
+        Dim schema As New DataTable
+        Using con As SqlClient.SqlConnection = Open_Connection()
+            Call New SqlClient.SqlDataAdapter("select * from " & Tablename & " where 1=0", con).Fill(schema)
+        End Using
+        Return Get_Value("select coalesce(max(" & schema.Columns(0).ColumnName & "),0)+1 from " & Tablename)
     End Function
 
     Public Function Get_Option(ByVal nr As Object, Optional ByVal Mandantenabhaengig As Boolean = True) As String

@@ -38,9 +38,7 @@ Public Class clsStammdaten_flat
     Public Function Add_Row() As DataRow
         Dim tbl As DataTable = db.dsDaten.Tables(0)
         Dim row As DataRow = tbl.NewRow()
-        Using k As New clsDB
-            row(0) = k.Get_DBKey(Tablename)
-        End Using
+        row(0) = db.Get_DBKey(Tablename)
         For Each r As DataRow In tbl.Rows
             If r.RowState <> DataRowState.Deleted Then row(0) = Math.Max(CInt(row(0)), CInt(r(0)) + 1)
         Next
