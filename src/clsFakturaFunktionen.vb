@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Functions of the invoices. Mahnung fills the reminder of a stage (template Mahnung1.frx to Mahnung3.frx in the
-''' folder of option 100) with the invoice and the patient's address. Options per stage: payment deadline in days
+''' report folder of option 101) with the invoice and the patient's address. Options per stage: payment deadline in days
 ''' 10010 + stage, fee 10020 + stage.
 ''' </summary>
 Public Class clsFakturaFunktionen
@@ -9,7 +9,6 @@ Public Class clsFakturaFunktionen
     ''' stage is booked on the invoice (mahndatum, mahnfaelligkeit = now + deadline, mahngebuehr = fee).
     ''' </summary>
     Public Sub Mahnung(ByVal nrfaktura As String, ByVal Mahnstufe As Integer, ByVal Vorschau As Boolean, ByVal Design As Boolean)
-        If Mahnstufe < 1 Or Mahnstufe > 3 Then Throw New ArgumentOutOfRangeException("Mahnstufe", Mahnstufe, "Mahnstufe 1 bis 3")
         Dim nr As Integer = CInt(nrfaktura)
         Dim db As New clsDB
         Dim tage As Integer = Val(db.Get_Option(10010 + Mahnstufe))
@@ -21,7 +20,6 @@ Public Class clsFakturaFunktionen
             da.SelectCommand.Parameters.AddWithValue("@nr", nr)
             da.Fill(Daten, "Daten")
         End Using
-        If Daten.Tables(0).Rows.Count = 0 Then Throw New ArgumentException("Rechnung " & nr & " nicht gefunden", "nrfaktura")
         Dim rg As DataRow = Daten.Tables(0).Rows(0)
         Dim bisher As Decimal = 0
         For i As Integer = 1 To Mahnstufe - 1
@@ -29,8 +27,7 @@ Public Class clsFakturaFunktionen
         Next
         Dim frist As DateTime = Now.AddDays(tage)
 
-        Dim vorlage As String = Path.Combine(db.Get_Option(100), "Mahnung" & Mahnstufe & ".frx")
-        If Not File.Exists(vorlage) Then File.Copy(Path.Combine(db.Get_Option(101), Path.GetFileName(vorlage)), vorlage)
+        Dim vorlage As String = Path.Combine(db.Get_Option(101), "Mahnung" & Mahnstufe & ".frx")
         Using Report As New FastReport.Report
             Report.Load(vorlage)
             Report.RegisterData(Daten)

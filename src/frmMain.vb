@@ -8,7 +8,7 @@ Public Class frmMain
         Me.Size = New Size(1200, 850)
         Dim menu As New MenuStrip
         Dim fenster As New ToolStripMenuItem("Fenster")
-        fenster.DropDownItems.Add("Patienten", Nothing, Sub() Open_Child(New Patient))
+        fenster.DropDownItems.Add("Patienten", Nothing, Sub() Open_Patient())
         fenster.DropDownItems.Add("Mahnungen", Nothing, Sub() Open_Child(New Mahnungen))
         fenster.DropDownItems.Add("Auswertungen", Nothing, Sub() Open_Child(New frmAuswertung))
         fenster.DropDownItems.Add("Programmeinstellungen", Nothing, Sub() Open_Child(New frmProgrammeinstellungen))
@@ -27,4 +27,15 @@ Public Class frmMain
         f.MdiParent = Me
         f.Show()
     End Sub
+
+    ''' <summary>Opens the patient window on the first patient in name order; with none yet, on the template.</summary>
+    Public Function Open_Patient() As Patient
+        Dim f As New Patient
+        Open_Child(f)
+        Try
+            f.tsbtnfirst_Click(Nothing, EventArgs.Empty)
+        Catch ex As IndexOutOfRangeException
+        End Try
+        Return f
+    End Function
 End Class

@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Starts the database side of DALVIVIO: a PostgreSQL cluster of our own (stand-in for the
-# practice's Microsoft SQL Server), the database dalvivio rebuilt from src/Database/*.sql,
-# and the SQL Server stand-in (stubs/SqlServer, speaks TDS on 127.0.0.1) in front of it.
+# practice's Microsoft SQL Server), the database dalvivio made from src/Database/*.sql when it is
+# missing (--fresh: dropped and made anew with the sample rows), and the SQL Server stand-in
+# (stubs/SqlServer, speaks TDS on 127.0.0.1) in front of it, started anew each time.
 # Idempotent; runs as root (PostgreSQL then runs as the user postgres) or as a normal user.
 set -euo pipefail
 export LC_COLLATE=C
@@ -36,22 +37,27 @@ fi
 
 PSQL=(env PGOPTIONS="-c client_min_messages=warning" psql -X -q -h 127.0.0.1 -p "$PGPORT" -U postgres)
 
-# 2. Database from src/Database/*.sql
-"${PSQL[@]}" -d postgres -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS dalvivio WITH (FORCE)" \
-	-c "CREATE DATABASE dalvivio TEMPLATE template0 ENCODING 'UTF8'"
-for f in "$REPO"/src/Database/*.sql; do
-	[ -e "$f" ] || continue
-	"${PSQL[@]}" -d dalvivio -v ON_ERROR_STOP=1 -v workdir="$WORK" -v repo="$REPO" -f "$f"
-done
+# 2. Database from src/Database/*.sql, when it is missing or --fresh asks for it
+MADE=0
+if [ "${1:-}" = --fresh ] || [ -z "$("${PSQL[@]}" -d postgres -Atc "select 1 from pg_database where datname = 'dalvivio'")" ]; then
+	"${PSQL[@]}" -d postgres -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS dalvivio WITH (FORCE)" \
+		-c "CREATE DATABASE dalvivio TEMPLATE template0 ENCODING 'UTF8'"
+	for f in "$REPO"/src/Database/*.sql; do
+		[ -e "$f" ] || continue
+		"${PSQL[@]}" -d dalvivio -v ON_ERROR_STOP=1 -v workdir="$WORK" -v repo="$REPO" -f "$f"
+	done
+	MADE=1
+fi
 
-# 3. Folders named by options, reports into the folder of option 100
+# 3. Folders named by options; when the database was made, a copy of src/Reports into those of options 100 and 101
 if "${PSQL[@]}" -d dalvivio -Atc "select 1 from optionen limit 1" >/dev/null 2>&1; then
 	"${PSQL[@]}" -d dalvivio -Atc "select wert from optionen where wert is not null" | while IFS= read -r v; do
 		case "$v" in "$WORK"*/) mkdir -p "$v" ;; esac
 	done
-	REPORTS="$("${PSQL[@]}" -d dalvivio -Atc "select wert from optionen where nroption = 100")"
-	if [ -n "$REPORTS" ] && [ -d "$REPO/src/Reports" ]; then
-		mkdir -p "$REPORTS" && cp -r "$REPO/src/Reports/." "$REPORTS/"
+	if [ "$MADE" = 1 ]; then
+		"${PSQL[@]}" -d dalvivio -Atc "select wert from optionen where nroption in (100, 101)" | while IFS= read -r v; do
+			cp -r "$REPO/src/Reports/." "$v"
+		done
 	fi
 fi
 

@@ -1,9 +1,9 @@
 #!/usr/bin/env bash
-# Builds the program and its tests, starts the database stand-in when it is not listening, and runs the
-# tests with Mono under Xvfb. Ends with the line "N passed, N failed".
+# Builds the program and its tests, reloads the database with the sample rows (stubs/start-database.sh
+# --fresh), and runs the tests with Mono under Xvfb. Ends with the line "N passed, N failed".
 set -euo pipefail
 cd "$(dirname "$0")/.."
-(exec 3<>/dev/tcp/127.0.0.1/${DALVIVIO_TDS_PORT:-14330}) 2>/dev/null || bash stubs/start-database.sh
+bash stubs/start-database.sh --fresh
 dotnet build tests/DALVIVIO.Tests/DALVIVIO.Tests.vbproj -nologo -v q
 out=tests/DALVIVIO.Tests/bin/Debug/net48
 export MONO_IOMAP=all

@@ -33,6 +33,14 @@ Namespace PropertyGridEx
             End If
             MyBase.Refresh()
         End Sub
+
+        ''' <summary>Hands the menu on to the inner controls, so that a right click in the rows shows it.</summary>
+        Protected Overrides Sub OnContextMenuStripChanged(e As EventArgs)
+            For Each c As Control In Controls
+                c.ContextMenuStrip = ContextMenuStrip
+            Next
+            MyBase.OnContextMenuStripChanged(e)
+        End Sub
     End Class
 
     Public Class CustomProperty

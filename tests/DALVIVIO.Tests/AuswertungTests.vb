@@ -47,7 +47,7 @@ Public Class AuswertungTests
     End Function
 
     ' Runs action on the first open form that matches, as soon as a modal loop shows it.
-    Private Shared Sub On_Dialog(ByVal match As Func(Of Form, Boolean), ByVal action As Action(Of Form))
+    Friend Shared Sub On_Dialog(ByVal match As Func(Of Form, Boolean), ByVal action As Action(Of Form))
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
                                 Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(match)

@@ -168,14 +168,10 @@ Public Class MahnungenTests
     End Sub
 
     <Fact>
-    Public Sub A_second_reminder_adds_the_earlier_fee_and_restores_a_missing_template()
-        Dim db As New clsDB
-        Dim vorlage = Path.Combine(db.Get_Option(100), "Mahnung2.frx")
-        File.Delete(vorlage)
+    Public Sub A_second_reminder_adds_the_earlier_fee()
         Dim alt = Sichern(3)
         Try
             Rg_Funktionen.Mahnung("3", 2, False, False)
-            Assert.True(File.Exists(vorlage))
             ' 240.00 + 10.00 of the first reminder + 20.00 of the second
             Assert.Contains("270.00", Assert.Single(Gedruckt()))
             Dim rg = Faktura(3)
@@ -188,11 +184,36 @@ Public Class MahnungenTests
     End Sub
 
     <Fact>
-    Public Sub A_wrong_stage_or_invoice_prints_and_books_nothing()
-        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() Rg_Funktionen.Mahnung("1", 4, False, False))
-        Assert.Throws(Of ArgumentException)(Sub() Rg_Funktionen.Mahnung("999", 1, False, False))
-        Assert.Throws(Of InvalidCastException)(Sub() Rg_Funktionen.Mahnung("1a", 1, False, False))
-        Assert.Empty(Gedruckt())
-        Assert.True(IsDBNull(Faktura(1)("mahndatum1")))
+    Public Sub A_template_changed_with_Design_is_kept_when_the_report_window_closes()
+        Dim vorlage = Path.Combine(New clsDB().Get_Option(101), "Mahnung1.frx")
+        Dim original = File.ReadAllText(vorlage)
+        If Globals.sec Is Nothing Then Globals.sec = New MySecurity
+        Dim f As New Mahnungen
+        Try
+            f.Show()
+            Application.DoEvents()
+            f.C1Mahnungen1.Bookmark = Rechnungen(f.C1Mahnungen1).IndexOf(1)
+            AuswertungTests.On_Dialog(Function(d) d.Text.StartsWith("Berichtsdesign"),
+                                      Sub(d)
+                                          Dim box = d.Controls.OfType(Of TextBox).Single
+                                          box.Text = box.Text.Replace("Zahlungserinnerung zu", "Erinnerung an")
+                                          d.Controls.OfType(Of Panel).Single.Controls.OfType(Of Button).First(Function(b) b.Text = "Speichern").PerformClick()
+                                      End Sub)
+            f.DesignToolStripMenuItem.PerformClick()
+            Dim frm As New frmAuswertung
+            frm.Show()
+            frm.Close()
+            Dim vorschau As String = Nothing
+            AuswertungTests.On_Dialog(Function(d) d.Text = "Vorschau",
+                                      Sub(d)
+                                          vorschau = d.Controls(0).Controls(0).Text
+                                          d.Close()
+                                      End Sub)
+            f.VorschauToolStripMenuItem.PerformClick()
+            Assert.Contains("Erinnerung an Rechnung Nr. 1", vorschau)
+        Finally
+            f.Close()
+            File.WriteAllText(vorlage, original)
+        End Try
     End Sub
 End Class

@@ -50,10 +50,10 @@ Public Class PatientTests
     End Function
 
     <Fact>
-    Public Sub Browsing_goes_through_the_patients_in_name_order_and_shows_the_name()
-        Dim f = Open_Patient(1)
-        Assert.Equal("1 Muster Anna Bern", f.Text)
-        f.tsbtnfirst.PerformClick()
+    Public Sub The_window_opens_on_the_first_patient_and_browses_in_name_order()
+        Dim main As New frmMain
+        main.Show()
+        Dim f = main.Open_Patient()
         Assert.Equal(2, f.PatientNr)
         Assert.Equal("2 Beispiel Hans Zürich", f.Text)
         Assert.Equal(f.Text, f.Label1.Text)
