@@ -23,7 +23,8 @@ Public MustInherit Class PatientTab
     End Property
 
     Public Sub Refresh_Data()
-        SQL = "select * from " & Tablename & " where aktiv=1 and nrprivat=" & m_patientnr.ToString & " order by 1"
+        SQL = "select * from " & Tablename & " where aktiv=1 and nrprivat=@p0 order by 1"
+        Parameter = m_patientnr
         get_data()
     End Sub
 

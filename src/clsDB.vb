@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Data access of all windows over SqlClient with My.Settings.ConnectionString. Get_Tabledata fills
-''' dsDaten.Tables(0); Update_Data writes its changes back to the table named there, by the key in column 0.
+''' dsDaten.Tables(0), with Parameter (a value or an array of values) as @p0, @p1, ...; Update_Data writes its
+''' changes back to the table named there, by the key in column 0.
 ''' </summary>
 Public Class clsDB
     Implements IDisposable
@@ -20,7 +21,7 @@ Public Class clsDB
         If SQL = "" Then SQL = "select * from " & Tablename & " " & Where & " " & Sort
         dsDaten = New DataSet
         Using con As SqlClient.SqlConnection = Open_Connection()
-            Dim da As New SqlClient.SqlDataAdapter(SQL, con)
+            Dim da As New SqlClient.SqlDataAdapter(New_Command(con, SQL, If(TypeOf Parameter Is Object(), Parameter, If(Parameter Is Nothing, {}, {Parameter}))))
             da.Fill(dsDaten, Tablename)
         End Using
         Return dsDaten
@@ -65,13 +66,20 @@ Public Class clsDB
     Private Sub Add_Parameter(ByVal cmd As SqlClient.SqlCommand, ByVal name As String, ByVal type As Type, ByVal value As Object)
         Dim p As SqlClient.SqlParameter = cmd.Parameters.AddWithValue(name, value)
         Select Case Type.GetTypeCode(type)
-            Case TypeCode.Int16, TypeCode.Int32 : p.SqlDbType = SqlDbType.Int
-            Case TypeCode.Int64 : p.SqlDbType = SqlDbType.BigInt
-            Case TypeCode.Boolean : p.SqlDbType = SqlDbType.Bit
-            Case TypeCode.Decimal : p.SqlDbType = SqlDbType.Decimal
-            Case TypeCode.Double, TypeCode.Single : p.SqlDbType = SqlDbType.Float
-            Case TypeCode.DateTime : p.SqlDbType = SqlDbType.DateTime
-            Case Else : p.SqlDbType = SqlDbType.NVarChar
+            Case TypeCode.Int16, TypeCode.Int32
+                p.SqlDbType = SqlDbType.Int
+            Case TypeCode.Int64
+                p.SqlDbType = SqlDbType.BigInt
+            Case TypeCode.Boolean
+                p.SqlDbType = SqlDbType.Bit
+            Case TypeCode.Decimal
+                p.SqlDbType = SqlDbType.Decimal
+            Case TypeCode.Double, TypeCode.Single
+                p.SqlDbType = SqlDbType.Float
+            Case TypeCode.DateTime
+                p.SqlDbType = SqlDbType.DateTime
+            Case Else
+                p.SqlDbType = SqlDbType.NVarChar
         End Select
     End Sub
 

@@ -1,8 +1,8 @@
 ''' <summary>
-''' A grid editor of one table: get_data loads Tablename (or the rows of SQL) through clsDB, Neu
-''' adds a row under the next key, Speichern writes the changes back, Neu laden drops unsaved
-''' edits. A new row takes the values of the column=number conditions of SQL (nrprivat=5,
-''' aktiv=1), so it stays in the selection. Connectionstring is kept for the designers only; the
+''' A grid editor of one table: get_data loads Tablename (or the rows of SQL, with Parameter as @p0)
+''' through clsDB, Neu adds a row under the next key, Speichern writes the changes back, Neu laden drops
+''' unsaved edits. A new row takes the values of the column=number and column=@p0 conditions of SQL
+''' (nrprivat=5, aktiv=1), so it stays in the selection. Connectionstring is kept for the designers only; the
 ''' data goes through clsDB and My.Settings.ConnectionString.
 ''' </summary>
 Public Class clsStammdaten_flat
@@ -11,10 +11,11 @@ Public Class clsStammdaten_flat
 
     Public Property Tablename As String
     Public Property SQL As String = ""
+    Public Property Parameter As Object
     Public Property Connectionstring As String
 
     Public Sub get_data()
-        db.Get_Tabledata(Tablename, "", SQL, "", False, Nothing)
+        db.Get_Tabledata(Tablename, "", SQL, "", False, Parameter)
         bs.DataSource = db.dsDaten.Tables(0)
         DataGridView1.DataSource = bs
     End Sub
@@ -42,10 +43,11 @@ Public Class clsStammdaten_flat
         For Each r As DataRow In tbl.Rows
             If r.RowState <> DataRowState.Deleted Then row(0) = Math.Max(CInt(row(0)), CInt(r(0)) + 1)
         Next
-        For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(SQL, "(\w+)\s*=\s*(\d+)")
+        For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(SQL, "(\w+)\s*=\s*(\d+|@p0\b)")
             Dim dc As DataColumn = tbl.Columns(m.Groups(1).Value)
             If dc Is Nothing OrElse dc Is tbl.Columns(0) Then Continue For
-            If dc.DataType Is GetType(Boolean) Then row(dc) = m.Groups(2).Value <> "0" Else row(dc) = Convert.ChangeType(m.Groups(2).Value, dc.DataType)
+            Dim v As String = If(m.Groups(2).Value = "@p0", CStr(Parameter), m.Groups(2).Value)
+            If dc.DataType Is GetType(Boolean) Then row(dc) = v <> "0" Else row(dc) = Convert.ChangeType(v, dc.DataType)
         Next
         If tbl.Columns.Contains("erstellt_am") Then row("erstellt_am") = Now
         If tbl.Columns.Contains("mutiert_am") Then row("mutiert_am") = Now

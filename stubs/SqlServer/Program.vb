@@ -7,8 +7,6 @@ Imports System.Text
 Imports System.Threading
 
 Module Program
-    Public ReadOnly Trace As Boolean = Environment.GetEnvironmentVariable("DALVIVIO_TDS_TRACE") = "1"
-
     Sub Main()
         Encoding.RegisterProvider(CodePagesEncodingProvider.Instance)
         Dim port = CInt(If(Environment.GetEnvironmentVariable("DALVIVIO_TDS_PORT"), "14330"))

@@ -27,9 +27,12 @@ Friend Module SqlRewrite
                 e = If(e < 0, sql.Length, e + 2)
             End If
             If e < 0 Then
-                sb.Append(c) : i += 1
+                sb.Append(c)
+                i += 1
             Else
-                saved.Add(sql.Substring(i, e - i)) : sb.Append(ChrW(1) & (saved.Count - 1) & ChrW(2)) : i = e
+                saved.Add(sql.Substring(i, e - i))
+                sb.Append(ChrW(1) & (saved.Count - 1) & ChrW(2))
+                i = e
             End If
         End While
         Dim s = Regex.Replace(sb.ToString(), "\[([^\]]*)\]",

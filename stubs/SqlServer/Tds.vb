@@ -1,5 +1,6 @@
 ' Stand-in for Microsoft SQL Server (DALVIVIO tests and start): TDS packets, the tokens the
-' stand-in sends and the typed values SqlClient sends in RPC parameters.
+' stand-in sends and the typed values DALVIVIO sends in RPC parameters (int, bit, decimal,
+' datetime, varchar and nvarchar).
 Imports System.IO
 Imports System.Numerics
 Imports System.Text
@@ -19,7 +20,11 @@ Friend Class TdsIO
         Dim ms As New MemoryStream, hdr(7) As Byte, first = True
         Do
             If Not ReadFull(hdr) Then Return Nothing
-            If first Then type = hdr(0) : status = hdr(1) : first = False
+            If first Then
+                type = hdr(0)
+                status = hdr(1)
+                first = False
+            End If
             Dim body((CInt(hdr(2)) << 8 Or hdr(3)) - 9) As Byte
             If Not ReadFull(body) Then Return Nothing
             ms.Write(body, 0, body.Length)
@@ -81,39 +86,70 @@ Friend Class Tokens
         w.Write(v)
     End Sub
     Sub BVarChar(s As String)
-        B(s.Length) : Bytes(Encoding.Unicode.GetBytes(s))
+        B(s.Length)
+        Bytes(Encoding.Unicode.GetBytes(s))
     End Sub
     Sub USVarChar(s As String)
-        U16(s.Length) : Bytes(Encoding.Unicode.GetBytes(s))
+        U16(s.Length)
+        Bytes(Encoding.Unicode.GetBytes(s))
     End Sub
 
     Sub EnvChange(type As Integer, newValue As String, oldValue As String)
-        B(&HE3) : U16(3 + 2 * (newValue.Length + oldValue.Length)) : B(type) : BVarChar(newValue) : BVarChar(oldValue)
+        B(&HE3)
+        U16(3 + 2 * (newValue.Length + oldValue.Length))
+        B(type)
+        BVarChar(newValue)
+        BVarChar(oldValue)
     End Sub
     Sub EnvChange(type As Integer, newValue As Byte(), oldValue As Byte())
-        B(&HE3) : U16(3 + newValue.Length + oldValue.Length) : B(type)
-        B(newValue.Length) : Bytes(newValue) : B(oldValue.Length) : Bytes(oldValue)
+        B(&HE3)
+        U16(3 + newValue.Length + oldValue.Length)
+        B(type)
+        B(newValue.Length)
+        Bytes(newValue)
+        B(oldValue.Length)
+        Bytes(oldValue)
     End Sub
-    ' DONE &HFD, DONEPROC &HFE, DONEINPROC &HFF; status 1 more, 2 error, &H10 count, &H20 attention
+    ' DONE &HFD, DONEPROC &HFE, DONEINPROC &HFF; status 1 more, 2 error, &H10 count
     Sub Done(token As Integer, status As Integer, curCmd As Integer, count As Long)
-        B(token) : U16(status) : U16(curCmd) : I64(count)
+        B(token)
+        U16(status)
+        U16(curCmd)
+        I64(count)
     End Sub
     Sub ErrorToken(number As Integer, message As String, severity As Integer)
         If message.Length > 4000 Then message = message.Substring(0, 4000)
         Const server = "DALVIVIO"
-        B(&HAA) : U16(4 + 1 + 1 + 2 + 2 * message.Length + 1 + 2 * server.Length + 1 + 4)
-        I32(number) : B(1) : B(severity) : USVarChar(message) : BVarChar(server) : BVarChar("") : I32(1)
+        B(&HAA)
+        U16(4 + 1 + 1 + 2 + 2 * message.Length + 1 + 2 * server.Length + 1 + 4)
+        I32(number)
+        B(1)
+        B(severity)
+        USVarChar(message)
+        BVarChar(server)
+        BVarChar("")
+        I32(1)
     End Sub
     Sub LoginAck()
         Const prog = "Microsoft SQL Server"
-        B(&HAD) : U16(1 + 4 + 1 + 2 * prog.Length + 4) : B(1)
-        Bytes({&H74, 0, 0, 4}) : BVarChar(prog) : Bytes({15, 0, 7, &HD0})
+        B(&HAD)
+        U16(1 + 4 + 1 + 2 * prog.Length + 4)
+        B(1)
+        Bytes({&H74, 0, 0, 4})
+        BVarChar(prog)
+        Bytes({15, 0, 7, &HD0})
     End Sub
-    ' PLP value (nvarchar(max), varbinary(max)); Nothing = NULL
+    ' PLP value (nvarchar(max)); Nothing = NULL
     Sub Plp(data As Byte())
-        If data Is Nothing Then I64(-1) : Return
+        If data Is Nothing Then
+            I64(-1)
+            Return
+        End If
         I64(data.Length)
-        If data.Length > 0 Then I32(data.Length) : Bytes(data)
+        If data.Length > 0 Then
+            I32(data.Length)
+            Bytes(data)
+        End If
         I32(0)
     End Sub
     Sub Decimal17(d As Decimal, scale As Integer)
@@ -123,13 +159,20 @@ Friend Class Tokens
         Dim mag = New BigInteger(raw) * BigInteger.Pow(10, scale - ((bits(3) >> 16) And &HFF))
         Dim mb = mag.ToByteArray()
         Array.Copy(mb, out, Math.Min(16, mb.Length))
-        B(17) : B(If(d < 0, 0, 1)) : Bytes(out)
+        B(17)
+        B(If(d < 0, 0, 1))
+        Bytes(out)
     End Sub
     Sub DateTime8(dt As DateTime)
         Dim days = (dt.Date - New DateTime(1900, 1, 1)).Days
         Dim t300 = CLng(Math.Round(dt.TimeOfDay.Ticks * 300.0 / TimeSpan.TicksPerSecond))
-        If t300 >= 25920000 Then days += 1 : t300 = 0
-        B(8) : I32(days) : I32(CInt(t300))
+        If t300 >= 25920000 Then
+            days += 1
+            t300 = 0
+        End If
+        B(8)
+        I32(days)
+        I32(CInt(t300))
     End Sub
 End Class
 
@@ -154,17 +197,21 @@ Friend Class Payload
         End Get
     End Property
     Function B() As Integer
-        Pos += 1 : Return d(Pos - 1)
+        Pos += 1
+        Return d(Pos - 1)
     End Function
     Function U16() As Integer
-        Pos += 2 : Return BitConverter.ToUInt16(d, Pos - 2)
+        Pos += 2
+        Return BitConverter.ToUInt16(d, Pos - 2)
     End Function
     Function I32() As Integer
-        Pos += 4 : Return BitConverter.ToInt32(d, Pos - 4)
+        Pos += 4
+        Return BitConverter.ToInt32(d, Pos - 4)
     End Function
     Function Take(n As Integer) As Byte()
         Dim r(n - 1) As Byte
-        Array.Copy(d, Pos, r, 0, n) : Pos += n
+        Array.Copy(d, Pos, r, 0, n)
+        Pos += n
         Return r
     End Function
     Function Str(chars As Integer) As String
@@ -178,67 +225,50 @@ Friend Class Payload
     Function Param(ByRef name As String) As Object
         name = Str(B())
         B()
-        Dim type = B(), len = 0, scale = 0, plp = False
+        Dim type = B(), scale = 0, plp = False
         Select Case type
-            Case &H1F : Return DBNull.Value
-            Case &H30, &H32 : len = 1
-            Case &H34 : len = 2
-            Case &H38, &H3B, &H7A, &H3A : len = 4
-            Case &H7F, &H3E, &H3C, &H3D : len = 8
-            Case &H26, &H68, &H6D, &H6E, &H6F, &H24 : B()
-            Case &H6A, &H6C : B() : B() : scale = B()
-            Case &H28
-            Case &H29, &H2A, &H2B : scale = B()
-            Case &HA5, &HA7, &HAD, &HAF, &HE7, &HEF
+            Case &H26, &H68, &H6F
+                B()
+            Case &H6A, &H6C
+                B()
+                B()
+                scale = B()
+            Case &HA7, &HE7
                 plp = U16() = &HFFFF
-                If type <> &HA5 AndAlso type <> &HAD Then Pos += 5
-            Case &H22, &H23, &H63
-                I32()
-                If type <> &H22 Then Pos += 5
-            Case Else : Throw New NotSupportedException("TDS type 0x" & type.ToString("X2") & " is not supported")
+                Pos += 5
+            Case Else
+                Throw New NotSupportedException("TDS type 0x" & type.ToString("X2") & " is not supported")
         End Select
         Dim v As Byte()
         If plp Then
             v = ReadPlp()
             If v Is Nothing Then Return DBNull.Value
         Else
-            If len = 0 Then
-                Select Case type
-                    Case &HA5, &HA7, &HAD, &HAF, &HE7, &HEF : len = U16() : If len = &HFFFF Then Return DBNull.Value
-                    Case &H22, &H23, &H63 : len = I32() : If len = -1 Then Return DBNull.Value
-                    Case Else : len = B() : If len = 0 Then Return DBNull.Value
-                End Select
+            Dim len As Integer
+            If type = &HA7 OrElse type = &HE7 Then
+                len = U16()
+                If len = &HFFFF Then Return DBNull.Value
+            Else
+                len = B()
+                If len = 0 Then Return DBNull.Value
             End If
             v = Take(len)
         End If
         Select Case type
-            Case &H30, &H34, &H38, &H7F, &H26
-                Select Case len
-                    Case 1 : Return CInt(v(0))
-                    Case 2 : Return CInt(BitConverter.ToInt16(v, 0))
-                    Case 4 : Return BitConverter.ToInt32(v, 0)
-                    Case Else : Return BitConverter.ToInt64(v, 0)
-                End Select
-            Case &H32, &H68 : Return v(0) <> 0
-            Case &H3B, &H3E, &H6D : Return If(len = 4, CDbl(BitConverter.ToSingle(v, 0)), BitConverter.ToDouble(v, 0))
-            Case &H3C, &H7A, &H6E
-                If len = 4 Then Return BitConverter.ToInt32(v, 0) / 10000D
-                Return ((CLng(BitConverter.ToInt32(v, 0)) << 32) Or BitConverter.ToUInt32(v, 4)) / 10000D
-            Case &H3A, &H3D, &H6F
-                If len = 4 Then Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToUInt16(v, 0)).AddMinutes(BitConverter.ToUInt16(v, 2))
+            Case &H26
+                Return BitConverter.ToInt32(v, 0)
+            Case &H68
+                Return v(0) <> 0
+            Case &H6F
                 Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(v, 0)).AddTicks(BitConverter.ToUInt32(v, 4) * TimeSpan.TicksPerSecond \ 300)
-            Case &H28 : Return DateOf(v, 0)
-            Case &H29 : Return TimeOf(v, len, scale)
-            Case &H2A : Return DateOf(v, len - 3).Add(TimeOf(v, len - 3, scale))
-            Case &H2B : Return DateTime.SpecifyKind(DateOf(v, len - 5).Add(TimeOf(v, len - 5, scale)), DateTimeKind.Utc)
             Case &H6A, &H6C
                 Dim m(12) As Byte
-                Array.Copy(v, 1, m, 0, Math.Min(12, len - 1))
+                Array.Copy(v, 1, m, 0, Math.Min(12, v.Length - 1))
                 Return New Decimal(BitConverter.ToInt32(m, 0), BitConverter.ToInt32(m, 4), BitConverter.ToInt32(m, 8), v(0) = 0, CByte(scale))
-            Case &H24 : Return New Guid(v)
-            Case &HE7, &HEF, &H63 : Return Encoding.Unicode.GetString(v)
-            Case &HA7, &HAF, &H23 : Return Ansi.GetString(v)
-            Case Else : Return v
+            Case &HE7
+                Return Encoding.Unicode.GetString(v)
+            Case Else
+                Return Ansi.GetString(v)
         End Select
     End Function
 
@@ -251,16 +281,5 @@ Friend Class Payload
             If n = 0 Then Return ms.ToArray()
             ms.Write(Take(n), 0, n)
         Loop
-    End Function
-
-    Private Shared Function DateOf(v As Byte(), at As Integer) As DateTime
-        Return New DateTime(1, 1, 1).AddDays(v(at) Or CInt(v(at + 1)) << 8 Or CInt(v(at + 2)) << 16)
-    End Function
-    Private Shared Function TimeOf(v As Byte(), len As Integer, scale As Integer) As TimeSpan
-        Dim t As Long = 0
-        For i = len - 1 To 0 Step -1
-            t = t << 8 Or v(i)
-        Next
-        Return TimeSpan.FromTicks(t * CLng(10 ^ (7 - scale)))
     End Function
 End Class

@@ -13,7 +13,8 @@ Namespace C1.Win.C1TrueDBGrid
         Public ReadOnly Row As Integer
         Public ReadOnly CellStyle As DataGridViewCellStyle
         Public Sub New(row As Integer, style As DataGridViewCellStyle)
-            Me.Row = row : CellStyle = style
+            Me.Row = row
+            CellStyle = style
         End Sub
     End Class
 
@@ -114,7 +115,10 @@ Namespace C1.Win.C1TrueDBGrid
             For Each k As DataGridViewColumn In kept
                 Dim c As DataGridViewColumn = MyBase.Columns.Cast(Of DataGridViewColumn).FirstOrDefault(Function(x) x IsNot k AndAlso x.DataPropertyName = k.DataPropertyName)
                 If c Is Nothing Then Continue For
-                c.HeaderText = k.HeaderText : c.Visible = k.Visible : c.ReadOnly = k.ReadOnly : c.Width = k.Width
+                c.HeaderText = k.HeaderText
+                c.Visible = k.Visible
+                c.ReadOnly = k.ReadOnly
+                c.Width = k.Width
             Next
             If row > 0 Then Bookmark = row
         End Sub
@@ -163,7 +167,8 @@ Namespace C1.Win.C1TrueDBGrid
     Public Class C1DataColumn
         Private ReadOnly grid As C1TrueDBGrid, col As DataGridViewColumn
         Friend Sub New(g As C1TrueDBGrid, c As DataGridViewColumn)
-            grid = g : col = c
+            grid = g
+            col = c
         End Sub
         Public Property Caption As String
             Get
@@ -210,7 +215,8 @@ Namespace C1.Win.C1TrueDBGrid
     Public Class C1DisplayColumn
         Private ReadOnly grid As C1TrueDBGrid, col As DataGridViewColumn
         Friend Sub New(g As C1TrueDBGrid, c As DataGridViewColumn)
-            grid = g : col = c
+            grid = g
+            col = c
         End Sub
         Public Property Locked As Boolean
             Get

@@ -15,7 +15,8 @@ Namespace DevComponents.DotNetBar
                 Return _text
             End Get
             Set(value As String)
-                _text = value : Owner?.RefreshStrip()
+                _text = value
+                Owner?.RefreshStrip()
             End Set
         End Property
         Public Property Visible As Boolean
@@ -23,7 +24,8 @@ Namespace DevComponents.DotNetBar
                 Return _visible
             End Get
             Set(value As Boolean)
-                _visible = value : Owner?.RefreshStrip()
+                _visible = value
+                Owner?.RefreshStrip()
             End Set
         End Property
     End Class
@@ -40,11 +42,16 @@ Namespace DevComponents.DotNetBar
             End Get
         End Property
         Public Sub AddRange(items As BaseItem())
-            For Each i In items : Add(i) : Next
+            For Each i In items
+                Add(i)
+            Next
         End Sub
         Protected Overrides Sub InsertItem(index As Integer, item As BaseItem)
             MyBase.InsertItem(index, item)
-            If _owner IsNot Nothing Then item.Owner = _owner : _owner.RefreshStrip()
+            If _owner IsNot Nothing Then
+                item.Owner = _owner
+                _owner.RefreshStrip()
+            End If
         End Sub
     End Class
 
@@ -107,7 +114,10 @@ Namespace DevComponents.DotNetBar
         ' Selects the next visible tab after the selected one, if there is one.
         Public Sub SelectNextTab()
             For i = _index + 1 To Tabs.Count - 1
-                If Tabs(i).Visible Then SelectedTabIndex = i : Return
+                If Tabs(i).Visible Then
+                    SelectedTabIndex = i
+                    Return
+                End If
             Next
         End Sub
 
@@ -115,7 +125,10 @@ Namespace DevComponents.DotNetBar
             ' A hidden selected tab gives way to the first visible one.
             If _index >= 0 AndAlso _index < Tabs.Count AndAlso Not Tabs(_index).Visible Then
                 Dim first = Tabs.FirstOrDefault(Function(t) t.Visible)
-                If first IsNot Nothing Then SelectedTabIndex = Tabs.IndexOf(first) : Return
+                If first IsNot Nothing Then
+                    SelectedTabIndex = Tabs.IndexOf(first)
+                    Return
+                End If
             End If
             _strip.Items.Clear()
             For i = 0 To Tabs.Count - 1

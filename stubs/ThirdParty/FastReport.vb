@@ -10,8 +10,17 @@ Imports System.Xml.Linq
 
 Namespace FastReport
     <Flags> Public Enum PreviewButtons
-        Print = 1 : Open = 2 : Save = 4 : Email = 8 : Find = 16 : Zoom = 32 : Outline = 64
-        PageSetup = 128 : Edit = 256 : Watermark = 512 : Navigator = 1024
+        Print = 1
+        Open = 2
+        Save = 4
+        Email = 8
+        Find = 16
+        Zoom = 32
+        Outline = 64
+        PageSetup = 128
+        Edit = 256
+        Watermark = 512
+        Navigator = 1024
     End Enum
 
     Public Class Report
@@ -24,7 +33,8 @@ Namespace FastReport
         Public Property Preview As Global.FastReport.Preview.PreviewControl
 
         Public Sub Load(fileName As String)
-            _frx = XDocument.Load(fileName) : _file = fileName
+            _frx = XDocument.Load(fileName)
+            _file = fileName
         End Sub
 
         Public Sub SetParameterValue(name As String, value As Object)
@@ -32,7 +42,9 @@ Namespace FastReport
         End Sub
 
         Public Sub RegisterData(data As DataSet)
-            For Each t As DataTable In data.Tables : _data(t.TableName) = New Global.FastReport.Data.DataSourceBase With {.Table = t} : Next
+            For Each t As DataTable In data.Tables
+                _data(t.TableName) = New Global.FastReport.Data.DataSourceBase With {.Table = t}
+            Next
         End Sub
 
         Public Function GetDataSource(name As String) As Global.FastReport.Data.DataSourceBase
@@ -59,10 +71,15 @@ Namespace FastReport
 
         ' Lines of a band: its TextObjects grouped by Top, placed by Left; a DataBand once per row of its DataSource.
         Private Sub Render(band As XElement, lines As List(Of String))
-            If band.Name.LocalName <> "DataBand" Then RenderObjects(band, lines, "", Nothing) : Return
+            If band.Name.LocalName <> "DataBand" Then
+                RenderObjects(band, lines, "", Nothing)
+                Return
+            End If
             Dim src = CStr(band.Attribute("DataSource")), ds = GetDataSource(src)
             If ds Is Nothing Then Return
-            For Each r As DataRow In ds.Table.Rows : RenderObjects(band, lines, src, r) : Next
+            For Each r As DataRow In ds.Table.Rows
+                RenderObjects(band, lines, src, r)
+            Next
         End Sub
 
         Private Sub RenderObjects(band As XElement, lines As List(Of String), src As String, row As DataRow)
@@ -110,7 +127,10 @@ Namespace FastReport
         End Sub
 
         Public Sub ShowPrepared()
-            If Preview IsNot Nothing Then Preview.ShowPages(_pages) : Return
+            If Preview IsNot Nothing Then
+                Preview.ShowPages(_pages)
+                Return
+            End If
             Using f As New Form With {.Text = "Vorschau", .Size = New Size(800, 700), .StartPosition = FormStartPosition.CenterScreen}
                 Dim pc As New Global.FastReport.Preview.PreviewControl With {.Dock = DockStyle.Fill}
                 f.Controls.Add(pc)
@@ -133,7 +153,10 @@ Namespace FastReport
             Directory.CreateDirectory(dir)
             Dim baseName = Path.Combine(dir, Path.GetFileNameWithoutExtension(_file) & "_" & Now.ToString("yyyyMMdd-HHmmss-fff"))
             Dim target = baseName & ".pdf", n = 1
-            While File.Exists(target) : n += 1 : target = baseName & "_" & n & ".pdf" : End While
+            While File.Exists(target)
+                n += 1
+                target = baseName & "_" & n & ".pdf"
+            End While
             WritePdf(_pages, target)
         End Sub
 
@@ -152,7 +175,8 @@ Namespace FastReport
                                            Try
                                                XDocument.Parse(box.Text)
                                            Catch ex As Exception
-                                               MessageBox.Show(ex.Message, f.Text) : Return
+                                               MessageBox.Show(ex.Message, f.Text)
+                                               Return
                                            End Try
                                            File.WriteAllText(_file, box.Text)
                                            f.DialogResult = DialogResult.OK
@@ -191,7 +215,9 @@ Namespace FastReport
                 Next
                 Dim xref = ms.Position
                 put("xref" & vbLf & "0 " & (objs.Count + 1) & vbLf & "0000000000 65535 f " & vbLf)
-                For Each o In offsets : put(o.ToString("0000000000") & " 00000 n " & vbLf) : Next
+                For Each o In offsets
+                    put(o.ToString("0000000000") & " 00000 n " & vbLf)
+                Next
                 put("trailer" & vbLf & "<< /Size " & (objs.Count + 1) & " /Root 1 0 R >>" & vbLf & "startxref" & vbLf & xref & vbLf & "%%EOF" & vbLf)
                 File.WriteAllBytes(fileName, ms.ToArray)
             End Using

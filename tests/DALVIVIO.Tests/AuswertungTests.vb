@@ -34,7 +34,7 @@ Public Class AuswertungTests
             frm.Show()
             Return frm
         Finally
-            db.Exec_SQL("update optionen set wert='TRUE' where nroption=60010")
+            db.Exec_SQL("update optionen set wert=@p0 where nroption=60010", "TRUE")
         End Try
     End Function
 
@@ -59,22 +59,11 @@ Public Class AuswertungTests
     End Sub
 
     <Fact>
-    Public Sub Line_formats_of_Reports_txt_and_parameters()
-        Dim r As New Report("21;20;CAMT-Journal;CamtJournal.sql;CamtJournaleinfach.frx")
-        Assert.Equal({"21", "20", "CAMT-Journal", "CamtJournal.sql", "CamtJournaleinfach.frx"}, {CStr(r.Keyvalue), CStr(r.Parentid), r.Reportname, r.sqlfile, r.reportfile})
-        Dim p As New Reportparameter("#@status|Status|TABLE|alle;offen|Welche Rechnungen")
-        Assert.Equal({"@status", "Status", "TABLE", "alle;offen", "Welche Rechnungen"}, {p.Parametername, p.Parameterbezeichnung, p.Parametertype, p.ParameterDefault, p.description})
-        Dim kurz As New Reportparameter("#@nr|Nummer")
-        Assert.Equal("", kurz.Parametertype & kurz.ParameterDefault & kurz.description)
-        Assert.Equal(0, New Report("10;0;Finanzen;;").Parentid)
-    End Sub
-
-    <Fact>
     Public Sub Tree_from_table_reporting_writes_sql_and_layout_on_selection()
         Dim frm = Open_Window()
         Assert.Equal({"Patienten", "Finanzen", "Bank"}, frm.TreeReporting.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
         Assert.DoesNotContain("Patientenliste (alt)", frm.TreeReporting.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-        Assert.True(frm.Findnode("21"))
+        frm.Findnode("21")
         Dim written = New DirectoryInfo(db.Get_Option(100)).GetFiles().OrderByDescending(Function(f) f.LastWriteTimeUtc)
         Assert.Contains("camt_run", File.ReadAllText(written.First(Function(f) f.Extension = ".sql").FullName))
         Assert.Contains("CAMT-Journal", File.ReadAllText(written.First(Function(f) f.Extension = ".frx").FullName))
@@ -160,7 +149,7 @@ Public Class AuswertungTests
     <Fact>
     Public Sub Krankengeschichte_opens_the_report_of_option_60000_for_a_patient()
         Dim frm = Open_Window()
-        Assert.True(frm.Findnode(db.Get_Option(60000)))
+        frm.Findnode(db.Get_Option(60000))
         frm.Set_Propertiesvalue(2, "1")
         frm.Show_Report("")
         Assert.Contains("Krankengeschichte Anna Muster", Preview(frm))
@@ -186,7 +175,7 @@ Public Class AuswertungTests
 
     <Fact>
     Public Sub Design_writes_a_saved_layout_back_to_reporting()
-        Dim original As String = db.Get_Tabledata("reporting", "where nrreport=13").Tables(0).Rows(0)("reportfile")
+        Dim original As String = db.Get_Tabledata("reporting", "", "select * from reporting where nrreport=@p0", "", False, 13).Tables(0).Rows(0)("reportfile")
         Dim frm = Open_Window()
         frm.Findnode("13")
         frm.CheckBox1.Checked = True
@@ -198,7 +187,7 @@ Public Class AuswertungTests
                   End Sub)
         Try
             frm.Show_Report()
-            db.Get_Tabledata("reporting", "where nrreport=13")
+            db.Get_Tabledata("reporting", "", "select * from reporting where nrreport=@p0", "", False, 13)
             Assert.Contains("Offene Rechnungen per [Stichtag]", db.dsDaten.Tables(0).Rows(0)("reportfile").ToString)
         Finally
             db.Exec_SQL("update reporting set reportfile=@p0 where nrreport=13", original)

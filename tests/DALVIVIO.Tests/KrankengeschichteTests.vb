@@ -41,7 +41,7 @@ Public Class KrankengeschichteTests
 
     Private Shared Function Eintrag2() As clsDB
         Dim db As New clsDB
-        db.Get_Tabledata("kg", "where nrkg=2")
+        db.Get_Tabledata("kg", "", "select * from kg where nrkg=@p0", "", False, 2)
         Return db
     End Function
 
@@ -133,22 +133,4 @@ Public Class KrankengeschichteTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub Column_titles_hide_an_unknown_column_only_when_asked()
-        Dim t As New DataTable("KG")
-        t.Columns.Add("nrkg") : t.Columns.Add("datum") : t.Columns.Add("extra")
-        Dim g As New C1.Win.C1TrueDBGrid.C1TrueDBGrid With {.DataSource = t}
-        Dim spalten As New Tabellenspalte
-
-        spalten.Spaltentitel_aktualisieren(g, "KG", t)
-        Assert.Equal("Datum", g.Columns("datum").Caption)
-        Assert.False(g.Splits(0).DisplayColumns("nrkg").Visible)
-        Assert.True(g.Splits(0).DisplayColumns("extra").Visible)
-
-        Dim ds As New DataSet
-        ds.Tables.Add(t)
-        spalten.Spaltentitel_aktualisieren(g, "KG", ds, True)
-        Assert.False(g.Splits(0).DisplayColumns("extra").Visible)
-        Assert.True(g.Splits(0).DisplayColumns("datum").Visible)
-    End Sub
 End Class

@@ -24,7 +24,7 @@ Public Class MahnungenTests
 
     Private Shared Function Faktura(nr As Integer) As DataRow
         Dim db As New clsDB
-        Return db.Get_Tabledata("faktura", "where nrfaktura=" & nr).Tables(0).Rows(0)
+        Return db.Get_Tabledata("faktura", "", "select * from faktura where nrfaktura=@p0", "", False, nr).Tables(0).Rows(0)
     End Function
 
     Private Function Gedruckt() As String()
@@ -38,7 +38,7 @@ Public Class MahnungenTests
 
     Private Shared Function Sichern(ParamArray nrs() As Integer) As clsDB
         Dim db As New clsDB
-        db.Get_Tabledata("faktura", "where nrfaktura in (" & String.Join(",", nrs) & ")")
+        db.Get_Tabledata("faktura", "", "select * from faktura where nrfaktura in (" & String.Join(",", nrs.Select(Function(n, i) "@p" & i)) & ")", "", False, nrs.Cast(Of Object).ToArray)
         Return db
     End Function
 

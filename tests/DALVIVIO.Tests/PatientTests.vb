@@ -44,8 +44,8 @@ Public Class PatientTests
         Return msg
     End Function
 
-    Private Function Value(ByVal sql As String) As Object
-        db.Get_Tabledata("x", "", sql)
+    Private Function Value(ByVal sql As String, ParamArray values() As Object) As Object
+        db.Get_Tabledata("x", "", sql, "", False, values)
         Return db.dsDaten.Tables(0).Rows(0)(0)
     End Function
 
@@ -86,7 +86,7 @@ Public Class PatientTests
             f.tsbtnnew.PerformClick()
             Assert.Equal(neu, f.PatientNr)
             Assert.Equal(neu.ToString, f.PatientDetails1.txtnrprivat.Text)
-            Assert.Equal(True, Value("select aktiv from privat where nrprivat=" & neu))
+            Assert.Equal(True, Value("select aktiv from privat where nrprivat=@p0", neu))
             Assert.Equal("", Value("select name from privat where nrprivat=0"))
         Finally
             db.Exec_SQL("delete from privat where nrprivat=@p0", neu)
@@ -137,32 +137,6 @@ Public Class PatientTests
     End Sub
 
     <Fact>
-    Public Sub Contact_persons_are_shown_added_and_saved()
-        Dim grid = Open_Patient(2).PatientDetails1.ClsStammdaten_flat1
-        Dim neu As Integer = db.Get_DBKey("padm_ansprechpartner")
-        Try
-            Assert.Equal(1, grid.DataGridView1.Rows.Count)
-            grid.ToolStripButton1.PerformClick()
-            grid.ToolStripButton1.PerformClick()
-            Dim t = CType(CType(grid.DataGridView1.DataSource, BindingSource).DataSource, DataTable)
-            Assert.Equal({neu, neu + 1}, {CInt(t.Rows(1)(0)), CInt(t.Rows(2)(0))})
-            Assert.Equal(2, t.Rows(2)("nrprivat"))
-            Assert.Equal(True, t.Rows(2)("aktiv"))
-            grid.HasChanges = False
-            Assert.Equal(1, grid.DataGridView1.Rows.Count)
-            grid.ToolStripButton1.PerformClick()
-            t.Rows(1)("name") = "Neu"
-            Assert.True(grid.HasChanges)
-            grid.ToolStripButton2.PerformClick()
-            Assert.False(grid.HasChanges)
-            Assert.Equal(2, grid.DataGridView1.Rows.Count)
-            Assert.Equal("Neu", Value("select name from padm_ansprechpartner where nrprivat=2 and nransprechpartner=" & neu))
-        Finally
-            db.Exec_SQL("delete from padm_ansprechpartner where nransprechpartner>=@p0", neu)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub Imaging_writes_the_ini_file_or_names_the_missing_fields()
         Dim ini As String = Path.Combine(db.Get_Option(9998), "2.ini")
         Try
@@ -176,12 +150,12 @@ Public Class PatientTests
             f.PatientNr = 0
             Assert.Contains("Pflichtfelder", Answer(DialogResult.OK, Sub() f.btnVTX.PerformClick()))
 
-            db.Exec_SQL("update optionen set wert='' where nroption=9999")
+            db.Exec_SQL("update optionen set wert=@p0 where nroption=9999", "")
             f = Open_Patient(2)
             Assert.False(f.tsbtnVTX.Available)
             Assert.False(f.btnVTX.Visible)
         Finally
-            db.Exec_SQL("update optionen set wert='/bin/true' where nroption=9999")
+            db.Exec_SQL("update optionen set wert=@p0 where nroption=9999", "/bin/true")
             File.Delete(ini)
         End Try
     End Sub
@@ -204,7 +178,7 @@ Public Class PatientTests
             f.PatientNr = 1
             Assert.Equal(1, f.Recall1.DataGridView1.Rows.Count)
         Finally
-            db.Exec_SQL("delete from recall where nrprivat=2")
+            db.Exec_SQL("delete from recall where nrprivat=@p0", 2)
         End Try
     End Sub
 

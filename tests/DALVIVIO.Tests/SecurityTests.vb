@@ -18,7 +18,7 @@ Public Class SecurityTests
 
     Private Shared Function Rows(form As String) As DataTable
         Using db As New clsDB
-            Return db.Get_Tabledata("securityobjects", "", "select * from securityobjects where formularname = '" & form & "' order by securityobjectkey").Tables(0)
+            Return db.Get_Tabledata("securityobjects", "", "select * from securityobjects where formularname = @p0 order by securityobjectkey", "", False, form).Tables(0)
         End Using
     End Function
 
@@ -59,7 +59,8 @@ Public Class SecurityTests
         tabs.TabPages.Add(New TabPage("B") With {.Name = "tpB"})
         Dim grid As New C1TrueDBGrid With {.Name = "grid"}
         Dim dt As New DataTable
-        dt.Columns.Add("betrag") : dt.Columns.Add("notiz")
+        dt.Columns.Add("betrag")
+        dt.Columns.Add("notiz")
         grid.DataSource = dt
         grid.Columns("betrag").Caption = "Betrag"
         grid.Columns("notiz").Caption = "Notiz"
@@ -238,7 +239,7 @@ Public Class SecurityTests
         Finally
             f.Dispose()
             Using db As New clsDB
-                db.Exec_SQL("delete from securityobjects where formularname = 'frmAuswertung' and mandantnr = 1")
+                db.Exec_SQL("delete from securityobjects where formularname = @p0 and mandantnr = @p1", "frmAuswertung", 1)
             End Using
         End Try
     End Sub

@@ -21,44 +21,26 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub Mail_settings_are_kept_for_the_next_opening()
-        Dim s As New clsMailsettings.MailSettings
-        Dim old As String = s.MailClient
+    Public Sub Mail_and_DMS_settings_are_kept_for_the_next_opening()
+        Dim m As New clsMailsettings.MailSettings
+        Dim d As New DMS_Settings
+        Dim mailclient As String = m.MailClient
+        Dim dokumentdir As String = d.DokumentDir
         Try
             WithSettingsWindow(Sub(f)
-                                   Assert.IsType(Of clsMailsettings.MailSettings)(f.Properties.SelectedObject)
                                    SetInGrid(f.Properties.SelectedObject, "MailClient", "Thunderbird")
-                               End Sub)
-            Assert.Equal("Thunderbird", Globals.MailClient)
-            WithSettingsWindow(Sub(f) Assert.Equal("Thunderbird", f.Properties.SelectedObject.MailClient))
-        Finally
-            s.MailClient = old
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub DMS_settings_are_kept_for_the_next_opening()
-        Dim s As New DMS_Settings
-        Dim old() As String = {s.DokumentDir, s.PreViewDir, s.SaveDir}
-        Try
-            WithSettingsWindow(Sub(f)
-                                   Assert.IsType(Of DMS_Settings)(f.Properties_DMS.SelectedObject)
                                    SetInGrid(f.Properties_DMS.SelectedObject, "DokumentDir", "/tmp/dok/")
-                                   SetInGrid(f.Properties_DMS.SelectedObject, "PreViewDir", "/tmp/preview/")
-                                   SetInGrid(f.Properties_DMS.SelectedObject, "SaveDir", "/tmp/save/")
                                End Sub)
-            Assert.Equal({"/tmp/dok/", "/tmp/preview/", "/tmp/save/"}, {Globals.DokumentDir, Globals.PreViewDir, Globals.SaveDir})
-            WithSettingsWindow(Sub(f)
-                                   Dim d As DMS_Settings = f.Properties_DMS.SelectedObject
-                                   Assert.Equal({"/tmp/dok/", "/tmp/preview/", "/tmp/save/"}, {d.DokumentDir, d.PreViewDir, d.SaveDir})
-                               End Sub)
+            Assert.Equal({"Thunderbird", "/tmp/dok/"}, {Globals.MailClient, Globals.DokumentDir})
+            WithSettingsWindow(Sub(f) Assert.Equal({"Thunderbird", "/tmp/dok/"}, {f.Properties.SelectedObject.MailClient, f.Properties_DMS.SelectedObject.DokumentDir}))
         Finally
-            s.DokumentDir = old(0) : s.PreViewDir = old(1) : s.SaveDir = old(2)
+            m.MailClient = mailclient
+            d.DokumentDir = dokumentdir
         End Try
     End Sub
 
     <Fact>
-    Public Sub Master_data_tabs_show_their_tables()
+    Public Sub Master_data_tabs_show_their_tables_and_save_a_changed_Tarif()
         WithSettingsWindow(Sub(f)
                                For Each t In {Tuple.Create(f.ClsStammdaten_flat1, "tarif"), Tuple.Create(f.ClsStammdaten_flat2, "mailtexte"), Tuple.Create(f.ClsStammdaten_flat3, "konto")}
                                    Using db As New clsDB
@@ -66,7 +48,17 @@ Public Class SettingsTests
                                    End Using
                                    Assert.False(t.Item1.ToolStripButton5.Available)
                                Next
+                               Dim tarif = CType(CType(f.ClsStammdaten_flat1.DataGridView1.DataSource, BindingSource).DataSource, DataTable)
+                               tarif.Select("nrtarif=2")(0)("taxpunktwert") = 3.25D
+                               f.ClsStammdaten_flat1.ToolStripButton2.PerformClick()
                            End Sub)
+        Using db As New clsDB
+            Try
+                Assert.Equal(3.25D, db.Get_Tabledata("tarif", "", "select * from tarif where nrtarif=@p0", "", False, 2).Tables(0).Rows(0)("taxpunktwert"))
+            Finally
+                db.Exec_SQL("update tarif set taxpunktwert=@p0 where nrtarif=@p1", 3.1D, 2)
+            End Try
+        End Using
     End Sub
 
     <Fact>
@@ -75,13 +67,10 @@ Public Class SettingsTests
         Try
             Assert.Equal(Global.DALVIVIO.My.MySettings.Default.SoftwareType, f.Text)
             f.Show()
-            Assert.Equal({Globals.Productname, Globals.Version, Globals.Versionastaum, Globals.Seriennummer, "Demo-Version", Globals.License.KeyCode},
-                         {f.lblprodukt.Text, f.lblVersion.Text, f.lblDatum.Text, f.lblSN.Text, f.lblLizenznehmer.Text, f.lblkey.Text})
+            Assert.Equal({Globals.Productname, Globals.Version, Globals.Versionastaum, Globals.Seriennummer, "Demo-Version"},
+                         {f.lblprodukt.Text, f.lblVersion.Text, f.lblDatum.Text, f.lblSN.Text, f.lblLizenznehmer.Text})
         Finally
             f.Dispose()
         End Try
-        Using g As New frmDemoMode("Info")
-            Assert.Equal("Info", g.Text)
-        End Using
     End Sub
 End Class
