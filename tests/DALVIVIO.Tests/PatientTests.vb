@@ -27,23 +27,6 @@ Public Class PatientTests
         o.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, {Nothing, If(e, EventArgs.Empty)})
     End Sub
 
-    ''' <summary>Runs a call that shows a message box, answers it with result and returns its text.</summary>
-    Private Shared Function Answer(ByVal result As DialogResult, ByVal a As Action) As String
-        Dim msg As String = Nothing
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm")
-                               If f Is Nothing Then Return
-                               t.Stop()
-                               msg = CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                               f.DialogResult = result
-                           End Sub
-        t.Start()
-        a()
-        t.Stop()
-        Return msg
-    End Function
-
     Private Function Value(ByVal sql As String, ParamArray values() As Object) As Object
         db.Get_Tabledata("x", "", sql, "", False, values)
         Return db.dsDaten.Tables(0).Rows(0)(0)
@@ -103,9 +86,9 @@ Public Class PatientTests
             Assert.False(f.PatientDetails1.HasChanges)
             f.PatientDetails1.txtBemerkung.Text = "Nur nachmittags"
             Assert.True(f.PatientDetails1.HasChanges)
-            Assert.Contains("speichern", Answer(DialogResult.Cancel, Sub() f.tsbtnnext.PerformClick()))
+            Assert.Contains("speichern", KrankengeschichteTests.Answer(DialogResult.Cancel, Sub() f.tsbtnnext.PerformClick()))
             Assert.Equal(2, f.PatientNr)
-            Answer(DialogResult.Yes, Sub() f.tsbtnnext.PerformClick())
+            KrankengeschichteTests.Answer(DialogResult.Yes, Sub() f.tsbtnnext.PerformClick())
             Assert.Equal(4, f.PatientNr)
             Assert.Equal("Nur nachmittags", Value("select bemerkung from privat where nrprivat=2"))
         Finally
@@ -148,7 +131,7 @@ Public Class PatientTests
             Assert.Contains("LASTNAME=Beispiel", text)
             Assert.Contains("SEX=M", text)
             f.PatientNr = 0
-            Assert.Contains("Pflichtfelder", Answer(DialogResult.OK, Sub() f.btnVTX.PerformClick()))
+            Assert.Contains("Pflichtfelder", KrankengeschichteTests.Answer(DialogResult.OK, Sub() f.btnVTX.PerformClick()))
 
             db.Exec_SQL("update optionen set wert=@p0 where nroption=9999", "")
             f = Open_Patient(2)
