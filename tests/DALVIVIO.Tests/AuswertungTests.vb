@@ -58,6 +58,16 @@ Public Class AuswertungTests
         tm.Start()
     End Sub
 
+    ' As soon as the report designer opens, replaces a text of the layout and saves it.
+    Friend Shared Sub On_Design(ByVal text As String, ByVal replacement As String)
+        On_Dialog(Function(f) f.Text.StartsWith("Berichtsdesign"),
+                  Sub(f)
+                      Dim box = f.Controls.OfType(Of TextBox).Single
+                      box.Text = box.Text.Replace(text, replacement)
+                      f.Controls.OfType(Of Panel).Single.Controls.OfType(Of Button).First(Function(b) b.Text = "Speichern").PerformClick()
+                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub Tree_from_table_reporting_writes_sql_and_layout_on_selection()
         Dim frm = Open_Window()
@@ -179,12 +189,7 @@ Public Class AuswertungTests
         Dim frm = Open_Window()
         frm.Findnode("13")
         frm.CheckBox1.Checked = True
-        On_Dialog(Function(f) f.Text.StartsWith("Berichtsdesign"),
-                  Sub(f)
-                      Dim box = f.Controls.OfType(Of TextBox).Single
-                      box.Text = box.Text.Replace("Offene Posten per", "Offene Rechnungen per")
-                      f.Controls.OfType(Of Panel).Single.Controls.OfType(Of Button).First(Function(b) b.Text = "Speichern").PerformClick()
-                  End Sub)
+        On_Design("Offene Posten per", "Offene Rechnungen per")
         Try
             frm.Show_Report()
             db.Get_Tabledata("reporting", "", "select * from reporting where nrreport=@p0", "", False, 13)

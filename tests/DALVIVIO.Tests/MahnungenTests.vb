@@ -193,12 +193,7 @@ Public Class MahnungenTests
             f.Show()
             Application.DoEvents()
             f.C1Mahnungen1.Bookmark = Rechnungen(f.C1Mahnungen1).IndexOf(1)
-            AuswertungTests.On_Dialog(Function(d) d.Text.StartsWith("Berichtsdesign"),
-                                      Sub(d)
-                                          Dim box = d.Controls.OfType(Of TextBox).Single
-                                          box.Text = box.Text.Replace("Zahlungserinnerung zu", "Erinnerung an")
-                                          d.Controls.OfType(Of Panel).Single.Controls.OfType(Of Button).First(Function(b) b.Text = "Speichern").PerformClick()
-                                      End Sub)
+            AuswertungTests.On_Design("Zahlungserinnerung zu", "Erinnerung an")
             f.DesignToolStripMenuItem.PerformClick()
             Dim frm As New frmAuswertung
             frm.Show()
