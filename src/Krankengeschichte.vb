@@ -87,8 +87,8 @@ Public Class Krankengeschichte
 
     Private Sub EintragBearbeitenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EintragBearbeitenToolStripMenuItem.Click
         Me.dtDatum.Value = Me.C1KG.Columns("Datum").Value
-        Me.txtBemerkung.Text = Me.C1KG.Columns("Bemerkung").Value
-        Me.txtBeschreibung.Text = Me.C1KG.Columns("Beschreibung").Value
+        Me.txtBemerkung.Text = Me.C1KG.Columns("Bemerkung").Value.ToString
+        Me.txtBeschreibung.Text = Me.C1KG.Columns("Beschreibung").Value.ToString
         Me.btnSave.Text = "Änderungen speichern"
     End Sub
 
@@ -113,6 +113,7 @@ Public Class Krankengeschichte
         Me.txtBemerkung.Text = ""
         Me.txtBeschreibung.Text = ""
         Me.dtDatum.Value = Now
+        Me.btnSave.Text = "Speichern"
     End Sub
 
     Private Sub C1KG_RowColChange(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs) Handles C1KG.RowColChange
@@ -121,8 +122,8 @@ Public Class Krankengeschichte
         End If
         Try
             Me.dtDatum.Value = Me.C1KG.Columns("Datum").Value
-            Me.txtBemerkung.Text = Me.C1KG.Columns("Bemerkung").Value
-            Me.txtBeschreibung.Text = Me.C1KG.Columns("Beschreibung").Value
+            Me.txtBemerkung.Text = Me.C1KG.Columns("Bemerkung").Value.ToString
+            Me.txtBeschreibung.Text = Me.C1KG.Columns("Beschreibung").Value.ToString
         Catch ex As Exception
 
         End Try

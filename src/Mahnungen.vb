@@ -143,12 +143,12 @@ Public Class Mahnungen
                 refresh_data(3)
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
     Private Sub MahnstopSetzenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MahnstopSetzenToolStripMenuItem.Click, MahnstopSetzenToolStrip2MenuItem.Click, MahnstopSetzenToolStrip3MenuItem.Click
-        ' Every exception is swallowed, so the Dispose call after the Try always runs.
+        ' Every exception is shown and caught, so the Dispose call after the Try always runs.
         Dim db As New clsDB
         Try
             If sender.name = "MahnstopSetzenToolStripMenuItem" Then
@@ -172,7 +172,8 @@ Public Class Mahnungen
                 C1Mahnungen3.Columns.Item("Mahnstop").Value = True
                 C1Mahnungen3.Update()
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
         db.Dispose()
     End Sub
@@ -199,7 +200,8 @@ Public Class Mahnungen
                 C1Mahnungen3.Columns.Item("Mahnstop").Value = False
                 C1Mahnungen3.Update()
             End If
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
         db.Dispose()
     End Sub
@@ -290,8 +292,8 @@ Public Class Mahnungen
             Exit Sub
         End If
 
-        ' One Try covers the whole loop. If one invoice throws, the remaining invoices are not
-        ' reminded and the grids are not reloaded.
+        ' One Try covers the whole loop. If one invoice throws, the run stops there, says why and
+        ' reloads the grids, which then list the invoices not yet reminded.
         Try
             If sender.name = "tsbtnMahnlauf1" Then
                 ' The run goes over all rows loaded at the last refresh, not a new query. Rows
@@ -331,7 +333,8 @@ Public Class Mahnungen
             ' Reloads all four grids, so each grid shows the state after the run.
             refresh_data()
         Catch ex As Exception
-
+            MsgBox("Mahnlauf abgebrochen: " & ex.Message, MsgBoxStyle.Exclamation)
+            refresh_data()
         End Try
 
     End Sub
@@ -357,6 +360,7 @@ Public Class Mahnungen
             Dim db As New clsDB
             Dim nrfaktura As String = C1Mahnungen2.Columns.Item("nrfaktura").Value
             db.Exec_SQL("Update faktura set  mutiert_am=getdate(), mutierer=" & ActUser.ToString & ",mahndatum1=null, mahnfaelligkeit1=null,mahngebuehr1=0 where nrfaktura=" & SqlZahl(nrfaktura))
+            db.Dispose()
             ' The reload has to come before the search, because the search reads the rows of the
             ' earlier stage's grid after the reset.
             refresh_data()
@@ -376,6 +380,7 @@ Public Class Mahnungen
             Dim db As New clsDB
             Dim nrfaktura As String = C1Mahnungen3.Columns.Item("nrfaktura").Value
             db.Exec_SQL("Update faktura set  mutiert_am=getdate(), mutierer=" & ActUser.ToString & ",mahndatum2=null, mahnfaelligkeit2=null,mahngebuehr2=0 where nrfaktura=" & SqlZahl(nrfaktura))
+            db.Dispose()
             refresh_data()
             Dim index As Integer
             index = 0
@@ -390,6 +395,7 @@ Public Class Mahnungen
             Dim db As New clsDB
             Dim nrfaktura As String = C1Mahnungen4.Columns.Item("nrfaktura").Value
             db.Exec_SQL("Update faktura set mutiert_am=getdate(), mutierer=" & ActUser.ToString & ",mahndatum3=null, mahnfaelligkeit3=null,mahngebuehr3=0 where nrfaktura=" & SqlZahl(nrfaktura))
+            db.Dispose()
             refresh_data()
             Dim index As Integer
             index = 0

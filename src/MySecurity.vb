@@ -418,6 +418,7 @@ Public Class MySecurity
                 t.backcolor = Color.White
                 t.ForeColor = Color.Black
                 t.enabled = True
+                t.ReadOnly = False
             Case "button"
                 Dim t As Button = d
                 t.Enabled = True
@@ -468,9 +469,10 @@ Public Class MySecurity
             adapter.SelectCommand = MyCommand
             adapter.Fill(securityData, "zInsert")
 
-            AppGlobals.AppDataSet.Tables.Add(securityData.Tables(0).Copy)
+            If securityData IsNot AppGlobals.AppDataSet Then AppGlobals.AppDataSet.Tables.Add(securityData.Tables(0).Copy)
 
         Catch ex As Exception
+            Throw
         Finally
             connection.Close()
             adapter.Dispose()
@@ -545,8 +547,8 @@ Public Class MySecurity
             Case "c1csharptextbox"
                 If ctlro Then ctlin.Enabled = False
                 Try
-                    ctlin.ReadOnly = True
-                    ctlin.enabled = True
+                    If ctlro Then ctlin.ReadOnly = True
+                    ctlin.enabled = Not ctlro
                 Catch ex As Exception
 
                 End Try
@@ -999,8 +1001,7 @@ Public Class MySecurity
 #End Region
     ''' <summary>
     ''' Loads every security row for the form with no client parameter, unlike LoadSessionSecurity.
-    ''' Connectionstring must be set first. Errors are swallowed, leaving securityData without
-    ''' tables, and callers then fail on Tables(0).
+    ''' Connectionstring must be set first. An error of the load reaches the caller.
     ''' </summary>
     Public Sub load_form_data(ByVal formname As String)
 
@@ -1030,6 +1031,7 @@ Public Class MySecurity
             adapter.Fill(securityData, "zInsert")
 
         Catch ex As Exception
+            Throw
         Finally
             connection.Close()
             adapter.Dispose()

@@ -12,7 +12,7 @@ Public Class Patient
 
       Cursor = Cursors.WaitCursor
       ' OnLoad stays True while the number is pushed into the child controls. The journal control
-      ' is not set here; it gets the number when its tab is selected.
+      ' gets the number here only while its tab is selected, otherwise when its tab is selected.
       Globals.OnLoad = True
 
       m_nrpatient = value
@@ -22,6 +22,7 @@ Public Class Patient
       Finanzen1.Patientnr = value
       Recall1.Patientnr = value
       ClsDokumente1.Patientnr = value
+      If SuperTabControl1.SelectedTab.Name = "Krankengeschichte" Then Krankengeschichte1.Patientnr = value
       Globals.OnLoad = False
       Cursor = Cursors.Default
 
@@ -111,6 +112,7 @@ Public Class Patient
       tsbtnVTX.Visible = True
       btnVTX.Visible = True
     End If
+    db.Dispose()
 
     Dim db1 As New clsDB
     If Globals.Applicationtype = Globals.ApplicationTypes.Projektabrechnung Then
@@ -124,7 +126,9 @@ Public Class Patient
     End If
 
 
-    If UCase(db1.Get_Option("60020", True)) = "FALSE" Then Exit Sub
+    Dim option60020 As String = db1.Get_Option("60020", True)
+    db1.Dispose()
+    If UCase(option60020) = "FALSE" Then Exit Sub
 
     Try
     Catch ex As Exception
@@ -227,9 +231,9 @@ Public Class Patient
       tstr += db.dsDaten.Tables(0).Rows(0)("Vorname").ToString
       tstr += db.dsDaten.Tables(0).Rows(0)("ort").ToString
       ' Finds the next patient by the concatenated key name+vorname+ort, for example
-      ' "Muster"+"Anna"+"Bern" gives "MusterAnnaBern". Quotes are doubled for the SQL literal. The
-      ' current number is excluded, and rows with an empty name or nrprivat<=0 are skipped.
-      db.Get_Tabledata("Patient", "", "Select top 1 * from privat where name <>'' and nrprivat>0 and name+vorname+ort>='" + tstr.Replace("'", "''") + "' and nrprivat<>" + Me.PatientNr.ToString + " order by name, vorname, ort, nrprivat", "", False, Nothing)
+      ' "Muster"+"Anna"+"Bern" gives "MusterAnnaBern". Patients with the same key follow in
+      ' number order. Rows with an empty name or nrprivat<=0 are skipped.
+      db.Get_Tabledata("Patient", "", "Select top 1 * from privat where name <>'' and nrprivat>0 and (name+vorname+ort>@p0 or (name+vorname+ort=@p0 and nrprivat>@p1)) order by name, vorname, ort, nrprivat", "", False, {tstr, Me.PatientNr})
       Me.PatientNr = db.dsDaten.Tables(0).Rows(0).Item(0)
     Catch ex As Exception
       ' Reached when no further row exists, since Rows(0) throws. Reassigning the property reruns
@@ -257,8 +261,9 @@ Public Class Patient
       tstr += db.dsDaten.Tables(0).Rows(0)("Vorname").ToString
       tstr += db.dsDaten.Tables(0).Rows(0)("ort").ToString
 
-      ' Mirror of the next-record query: <= on the same key and every sort column descending.
-      db.Get_Tabledata("Patient", "", "Select top 1 * from privat where name <>'' and nrprivat>0 and name+vorname+ort<='" + tstr.Replace("'", "''") + "' and nrprivat<>" + Me.PatientNr.ToString + " order by name desc, vorname desc, ort desc , nrprivat desc", "", False, Nothing)
+      ' Mirror of the next-record query: < on the key, or a lower number with the same key, and
+      ' every sort column descending.
+      db.Get_Tabledata("Patient", "", "Select top 1 * from privat where name <>'' and nrprivat>0 and (name+vorname+ort<@p0 or (name+vorname+ort=@p0 and nrprivat<@p1)) order by name desc, vorname desc, ort desc , nrprivat desc", "", False, {tstr, Me.PatientNr})
       Me.PatientNr = db.dsDaten.Tables(0).Rows(0).Item(0)
     Catch ex As Exception
       Me.PatientNr = Me.PatientNr
@@ -285,13 +290,13 @@ Public Class Patient
     For Each column As DataColumn In db.dsDaten.Tables(0).Columns
       newrow(column) = db.dsDaten.Tables(0).Rows(0)(column)
     Next
-    db.dsDaten.Tables(0).Rows(0)(0) = newkey
-    db.dsDaten.Tables(0).Rows(0)("Erstellt_am") = Now
-    db.dsDaten.Tables(0).Rows(0)("mutiert_am") = Now
-    db.dsDaten.Tables(0).Rows(0)("mutierer") = Globals.ActUser
-    db.dsDaten.Tables(0).Rows(0)("aktiv") = True
-    db.dsDaten.Tables(0).Rows(0)("Gueltigab") = Now
-    db.dsDaten.Tables(0).Rows(0)("GEBDAT") = Now
+    newrow(0) = newkey
+    newrow("Erstellt_am") = Now
+    newrow("mutiert_am") = Now
+    newrow("mutierer") = Globals.ActUser
+    newrow("aktiv") = True
+    newrow("Gueltigab") = Now
+    newrow("GEBDAT") = Now
 
     db.dsDaten.Tables(0).Rows.Add(newrow)
     db.Update_Data()
@@ -320,17 +325,14 @@ Public Class Patient
 
   Private Sub evh_Recall_Anzeigen(ByVal Datum As Date, ByVal patient As Integer, ByVal behandler As Integer) Handles evh.Recall_Anzeigen
     If Me.PatientNr = patient Then
-      ' SelectNextTab moves relative to the tab currently selected, and tabs can be reordered by
-      ' the user. The tab reached therefore depends on the current position.
-      Me.SuperTabControl1.SelectNextTab()
-      Me.SuperTabControl1.SelectNextTab()
+      Me.SuperTabControl1.SelectedTab = Me.SuperTabControl1.Tabs("Recall")
       Me.Recall1.SetValues(Datum, patient, behandler)
     End If
   End Sub
 
   Private Sub evh_Finanzen_Anzeigen(ByVal patient As Integer) Handles evh.Finanzen_Anzeigen
     If Me.PatientNr = patient Then
-      Me.SuperTabControl1.SelectNextTab()
+      Me.SuperTabControl1.SelectedTab = Me.SuperTabControl1.Tabs("Finanzen")
     End If
   End Sub
 
@@ -340,7 +342,7 @@ Public Class Patient
     Dim db As New clsDB
     db.Get_Tabledata("Privat", "where nrprivat=" + Me.PatientNr.ToString, "", "", False, Nothing)
 
-    If db.dsDaten.Tables(0).Rows(0).Item("Name") = "" Or db.dsDaten.Tables(0).Rows(0).Item("Vorname") = "" Or db.dsDaten.Tables(0).Rows(0).Item("Strasse") = "" Or db.dsDaten.Tables(0).Rows(0).Item("PLZ") = "" Or db.dsDaten.Tables(0).Rows(0).Item("Ort") = "" Or db.dsDaten.Tables(0).Rows(0).Item("gebdat").ToString = "" Then
+    If db.dsDaten.Tables(0).Rows(0).Item("Name").ToString = "" Or db.dsDaten.Tables(0).Rows(0).Item("Vorname").ToString = "" Or db.dsDaten.Tables(0).Rows(0).Item("Strasse").ToString = "" Or db.dsDaten.Tables(0).Rows(0).Item("PLZ").ToString = "" Or db.dsDaten.Tables(0).Rows(0).Item("Ort").ToString = "" Or db.dsDaten.Tables(0).Rows(0).Item("gebdat").ToString = "" Then
       MsgBox("Name, Vorname, Strasse, PLZ, Ort und Geburtsdatum sind Pflichtfelder. Bitte Daten korrigieren.")
       db.Dispose()
     Else
@@ -378,10 +380,12 @@ Public Class Patient
       FileClose(1)
 
       Try
-        ' Launch failures are swallowed, and the data file stays on disk.
+        ' On a launch failure the data file stays on disk.
         System.Diagnostics.Process.Start(vtxpath, vtxdatafile)
-      Catch
+      Catch ex As Exception
+        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
       End Try
+      db.Dispose()
 
     End If
 

@@ -755,7 +755,7 @@ Partial Class PatientDetailsFirma
         '
         'ClsStammdaten_flat1
         '
-        Me.ClsStammdaten_flat1.Connectionstring = "data source=dbserver.example;initial catalog=PADM;persist security info=false;workstation id=;packet size=4096;user id=sa;password=<password>"
+        Me.ClsStammdaten_flat1.Connectionstring = My.Settings.ConnectionString
         Me.ClsStammdaten_flat1.Location = New System.Drawing.Point(105, 399)
         Me.ClsStammdaten_flat1.Margin = New System.Windows.Forms.Padding(4)
         Me.ClsStammdaten_flat1.Name = "ClsStammdaten_flat1"

@@ -5,6 +5,7 @@ Public Class PatientDetailsFirma
     Private m_haschanges As Boolean
     Private DB As New clsDB
     Private FormReadonly As Boolean = False
+    Private m_changes_added As Boolean = False
     Private log As New clsLog
 
     Property PatientNr() As Integer
@@ -21,8 +22,8 @@ Public Class PatientDetailsFirma
                 log.Writelog("Partnerdetails: Get_Data Start", clsLog.Logtype.Information)
                 Get_Data()
                 log.Writelog("Partnerdetails: Get_Data Ende", clsLog.Logtype.Information)
-                ' Change handlers are attached only after the record is loaded, so filling the
-                ' fields does not count as a user edit.
+                ' Change handlers are attached once, after the first record is loaded, so filling
+                ' the fields does not count as a user edit.
                 AddChanges(Me)
                 cbboxNrAnrede.Select()
                 ' Reset after Select, because focusing and loading may already have raised change
@@ -60,7 +61,7 @@ Public Class PatientDetailsFirma
         ' A read-only form never prompts and always lets the caller continue.
         If FormReadonly = True Then Return True
         If HasChanges Then
-            Select Case MsgBox("Daten wurden verändert. Wollen Sie die Änderungen speichern", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
+            Select Case MsgBox("Daten wurden verändert. Wollen Sie die Änderungen speichern", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel)
                 Case MsgBoxResult.Yes
                     Save_Data()
                     Return True
@@ -80,6 +81,8 @@ Public Class PatientDetailsFirma
 #Region "change events"
 
     Private Sub AddChanges(ByVal Container As Control)
+        If m_changes_added Then Exit Sub
+        m_changes_added = True
         Dim list As New List(Of Control)
         ' Walks this control with the wildcard key "*", which matches every descendant at any
         ' depth.
@@ -128,6 +131,8 @@ Public Class PatientDetailsFirma
     Private Sub ChangesMade(ByVal sender As Object, ByVal e As EventArgs)
 
         Me.HasChanges = True
+        ' A date picked in a picker left blank for an empty column shows again.
+        If TypeOf sender Is DateTimePicker Then sender.Format = DateTimePickerFormat.Short
 
         Dim tp As Type = sender.GetType
         ' The check compares the exact type name, so a class derived from MaskedTextBox is not
@@ -242,7 +247,8 @@ Public Class PatientDetailsFirma
             ClsStammdaten_flat1.SQL = "Select * from padm_ansprechpartner where aktiv=1 and nrprivat=" & PatientNr.ToString
             ClsStammdaten_flat1.get_data()
             ClsStammdaten_flat1.ToolStripButton5.Visible = False
-        Catch
+        Catch ex As Exception
+            log.Writelog("PartnerDetails: Fill_Stammdaten: " & ex.Message, clsLog.Logtype.ApplError)
         End Try
         log.Writelog("PartnerDetails: Fill_Stammdaten Ende", clsLog.Logtype.Information)
     End Sub
@@ -316,6 +322,7 @@ Public Class PatientDetailsFirma
                         Try
                             chk.Checked = DR(dc.ColumnName)
                         Catch ex As Exception
+                            chk.Checked = False
                         End Try
                         Exit For
                     Else
@@ -378,12 +385,17 @@ Public Class PatientDetailsFirma
 
         If Globals.Applicationtype = Globals.ApplicationTypes.Projektabrechnung Then
             ' In Projektabrechnung the checklist holds a single item, so index 0 is set whatever
-            ' feldname is passed.
-            If value <> False Then
-                chklbAdresstyp.SetItemCheckState(0, CheckState.Checked)
-            Else
+            ' feldname is passed. Text that is no Boolean, such as the empty string from a DBNull,
+            ' unchecks it.
+            Try
+                If value <> False Then
+                    chklbAdresstyp.SetItemCheckState(0, CheckState.Checked)
+                Else
+                    chklbAdresstyp.SetItemCheckState(0, CheckState.Unchecked)
+                End If
+            Catch ex As Exception
                 chklbAdresstyp.SetItemCheckState(0, CheckState.Unchecked)
-            End If
+            End Try
         End If
         For i = 0 To chklbAdresstyp.Items.Count - 1
             Dim x As String = UCase(chklbAdresstyp.Items.Item(i).ToString)
@@ -437,9 +449,8 @@ Public Class PatientDetailsFirma
                     Exit For
                 ElseIf UCase(ctrl.Name) = "DT" & UCase(dc.ColumnName) Then
                     Dim dt As DateTimePicker = ctrl
-                    ' The picker value is always written, even when Get_Data blanked the display
-                    ' because the column was empty.
-                    DR.Item(dc.ColumnName) = dt.Value
+                    ' A picker that Get_Data blanked because the column was empty keeps it empty.
+                    If dt.Format = DateTimePickerFormat.Custom Then DR.Item(dc.ColumnName) = DBNull.Value Else DR.Item(dc.ColumnName) = dt.Value
                     Exit For
                 ElseIf UCase(ctrl.Name) = "CHK" & UCase(dc.ColumnName) Then
                     Dim chk As CheckBox = ctrl

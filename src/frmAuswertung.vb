@@ -5,6 +5,7 @@ Public Class frmAuswertung
     Dim ReportCollection As New Collection
     Dim ParameterColleation As New Collection
     Dim NodesThatMatch As New List(Of TreeNode)
+    Dim tempfiles As New List(Of String) ' Dateien, die das Fenster im Ordner der Option 100 geschrieben hat
     Dim usedb As Boolean = UCase(intdb.Get_Option(60010, True)) = "TRUE" ' Datenbank für Reports sql,frx und titles
 
     Public Function Findnode(ByVal keyvalue As String) As Boolean
@@ -195,6 +196,7 @@ Public Class frmAuswertung
                 reportfilename = intdb.Get_Option(100, True)
                 sqlfilename = reportfilename & Now.ToString("yyyyMMddhhmmss") & ".sql"
                 reportfilename = reportfilename & Now.ToString("yyyyMMddhhmmss") & ".frx"
+                tempfiles.AddRange({System.IO.Path.GetFileName(sqlfilename), System.IO.Path.GetFileName(reportfilename)})
 
                 Dim mydb As New clsDB
                 mydb.Get_Tabledata("Report", "", "Select * from reporting where nrreport=" & iKeynr.ToString, "", False, Nothing)
@@ -216,6 +218,8 @@ Public Class frmAuswertung
             get_filenames()
             Fill_Parameter()
         Catch
+            ' No report is selected then: a later run names the missing SQL file instead of running the last one.
+            sqlfilename = ""
             Exit Sub
         End Try
     End Sub
@@ -669,8 +673,10 @@ Public Class frmAuswertung
 
         File2.Close()
         'replace parameters
+        Dim sqlvalues As New Collection
         For i = 1 To commands.Count
             sqlstring = commands(i).ToString
+            Dim values As New List(Of Object)
             For j = 1 To ParameterColleation.Count
                 Dim param As Reportparameter = ParameterColleation(j)
                 Dim currentvalue As String = ""
@@ -695,9 +701,20 @@ Public Class frmAuswertung
                 End If
 
 
+                ' A value the SQL quotes ('@ort') goes as a parameter; one standing bare in it (order by
+                ' @sortierung, in (@nummern)) only when it holds letters, digits, spaces, points and commas.
+                If sqlstring.Contains("'" & param.Parametername & "'") Then
+                    sqlstring = sqlstring.Replace("'" & param.Parametername & "'", "@p" & values.Count)
+                    values.Add(currentvalue)
+                End If
+                If sqlstring.Contains(param.Parametername) And Not System.Text.RegularExpressions.Regex.IsMatch(currentvalue, "^[\w .,]*$") Then
+                    MsgBox(param.Parameterbezeichnung & ": ungültiger Wert " & currentvalue, MsgBoxStyle.Exclamation)
+                    Exit Sub
+                End If
                 sqlstring = sqlstring.Replace(param.Parametername, currentvalue)
             Next j
             sqls.Add(sqlstring)
+            sqlvalues.Add(values.ToArray)
 
         Next
 
@@ -709,7 +726,7 @@ Public Class frmAuswertung
             For sql As Integer = 1 To sqls.Count
 
                 Dim clsdb1 As New clsDB
-                clsdb1.Get_Tabledata("Reportdata", "", sqls(sql), "", False, Nothing)
+                clsdb1.Get_Tabledata("Reportdata", "", sqls(sql), "", False, sqlvalues(sql))
                 Daten.Tables.Add(clsdb1.dsDaten.Tables(0).Copy)
                 datatable_counter = datatable_counter + 1
                 Daten.Tables(Daten.Tables.Count - 1).TableName = "Daten_" & datatable_counter.ToString
@@ -717,7 +734,7 @@ Public Class frmAuswertung
             Next
         Else
             Dim reportdb As New clsDB
-            reportdb.Get_Tabledata("Reportdata", "", sqls(1), "", False, Nothing)
+            reportdb.Get_Tabledata("Reportdata", "", sqls(1), "", False, sqlvalues(1))
             Daten.Tables.Add(reportdb.dsDaten.Tables(0).Copy)
             Daten.Tables(Daten.Tables.Count - 1).TableName = "Daten"
             reportdb.Dispose()
@@ -809,7 +826,7 @@ Public Class frmAuswertung
     End Sub
 
     Private Sub frmAuswertung_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        'alle Dateien im user-temp Ordner löschen
+        'die Dateien löschen, die das Fenster im user-temp Ordner geschrieben hat
         Dim tempdir As String = intdb.Get_Option(100, True)
 
         DeleteDirectory(tempdir)
@@ -819,7 +836,7 @@ Public Class frmAuswertung
         If System.IO.Directory.Exists(path) Then
             Dim files() As String = System.IO.Directory.GetFiles(path)
             For Each filename As String In files
-                System.IO.File.Delete(filename)
+                If tempfiles.Contains(System.IO.Path.GetFileName(filename)) Then System.IO.File.Delete(filename)
             Next
         End If
 

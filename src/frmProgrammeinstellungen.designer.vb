@@ -130,8 +130,7 @@ Partial Class frmProgrammeinstellungen
         '
         'ClsStammdaten_flat1
         '
-        Me.ClsStammdaten_flat1.Connectionstring = "data source=dbserver.example;initial catalog=dpm2018_1;integrated security=SSPI;persist secu" &
-    "rity info=false;workstation id=;packet size=4096;user id=sa;password=<password>"
+        Me.ClsStammdaten_flat1.Connectionstring = My.Settings.ConnectionString
         Me.ClsStammdaten_flat1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ClsStammdaten_flat1.Location = New System.Drawing.Point(3, 3)
         Me.ClsStammdaten_flat1.Name = "ClsStammdaten_flat1"
@@ -151,8 +150,7 @@ Partial Class frmProgrammeinstellungen
         '
         'ClsStammdaten_flat3
         '
-        Me.ClsStammdaten_flat3.Connectionstring = "data source=dbserver.example;initial catalog=dpm2018_1;integrated security=SSPI;persist secu" &
-    "rity info=false;workstation id=;packet size=4096;user id=sa;password=<password>"
+        Me.ClsStammdaten_flat3.Connectionstring = My.Settings.ConnectionString
         Me.ClsStammdaten_flat3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ClsStammdaten_flat3.Location = New System.Drawing.Point(0, 0)
         Me.ClsStammdaten_flat3.Name = "ClsStammdaten_flat3"
@@ -172,8 +170,7 @@ Partial Class frmProgrammeinstellungen
         '
         'ClsStammdaten_flat2
         '
-        Me.ClsStammdaten_flat2.Connectionstring = "data source=dbserver.example;initial catalog=dpm2018_1;integrated security=SSPI;persist secu" &
-    "rity info=false;workstation id=;packet size=4096;user id=sa;password=<password>"
+        Me.ClsStammdaten_flat2.Connectionstring = My.Settings.ConnectionString
         Me.ClsStammdaten_flat2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ClsStammdaten_flat2.Location = New System.Drawing.Point(0, 0)
         Me.ClsStammdaten_flat2.Name = "ClsStammdaten_flat2"

@@ -48,7 +48,7 @@ insert into camt_run values
   (2, 2, now() - interval '1 day', 'camt053_geschaeftskonto_2.xml', 'RF18 0000 0000 0000 0000 0001', 1, 50.00, 'Teilzahlung'),
   (3, 2, now() - interval '1 day', 'camt053_geschaeftskonto_2.xml', 'Zahlung ohne Referenz', null, 35.00, 'nicht zugeordnet');
 
--- 100 report layouts (emptied when the report window closes), 101 SQL files of Reports.txt and the reminder
+-- 100 report layouts (the report window deletes the files it wrote there when it closes), 101 SQL files of Reports.txt and the reminder
 -- templates (both folders get a copy of src/Reports when the database is made), 102 PDF export,
 -- 103 sender shown on the reports, 60000 report of Krankengeschichte, 60010 report tree from table reporting
 insert into optionen values

@@ -104,22 +104,15 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
-        Public ReadOnly Property SelectedTab As SuperTabItem
+        Public Property SelectedTab As SuperTabItem
             Get
                 If _index < 0 OrElse _index >= Tabs.Count Then Return Nothing
                 Return TryCast(Tabs(_index), SuperTabItem)
             End Get
+            Set(value As SuperTabItem)
+                SelectedTabIndex = Tabs.IndexOf(value)
+            End Set
         End Property
-
-        ' Selects the next visible tab after the selected one, if there is one.
-        Public Sub SelectNextTab()
-            For i = _index + 1 To Tabs.Count - 1
-                If Tabs(i).Visible Then
-                    SelectedTabIndex = i
-                    Return
-                End If
-            Next
-        End Sub
 
         Friend Sub RefreshStrip()
             ' A hidden selected tab gives way to the first visible one.

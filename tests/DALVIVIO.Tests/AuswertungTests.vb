@@ -10,7 +10,7 @@ Public Class AuswertungTests
     Private ReadOnly db As New clsDB
     Private ReadOnly culture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
 
-    ' The layouts and Reports.txt are in the folder of option 100, which closing the window empties.
+    ' The layouts and Reports.txt are in the folder of option 100.
     Public Sub New()
         If Globals.sec Is Nothing Then Globals.sec = New MySecurity With {.Connectionstring = Global.DALVIVIO.My.MySettings.Default.ConnectionString}
         Directory.CreateDirectory(db.Get_Option(100))
@@ -95,9 +95,13 @@ Public Class AuswertungTests
 
         File.Copy(db.Get_Option(101) & "Reports.txt", db.Get_Option(100) & "Reports.txt", True)
         File.WriteAllText(db.Get_Option(100) & ActUser & "_Reports.txt", "20;0;Bank;;" & vbCrLf & "21;20;CAMT-Journal;CamtJournal.sql;CamtJournaleinfach.frx" & vbCrLf)
-        frm = Open_Window(False)
-        Assert.Equal("Bank", frm.TreeReporting.Nodes(0).Text)
-        Assert.Equal(1, frm.TreeReporting.Nodes.Count)
+        Try
+            frm = Open_Window(False)
+            Assert.Equal("Bank", frm.TreeReporting.Nodes(0).Text)
+            Assert.Equal(1, frm.TreeReporting.Nodes.Count)
+        Finally
+            File.Delete(db.Get_Option(100) & ActUser & "_Reports.txt")
+        End Try
     End Sub
 
     <Fact>
@@ -135,6 +139,9 @@ Public Class AuswertungTests
         Assert.Contains("Muster", Preview(frm))
         Assert.DoesNotContain("Beispiel", Preview(frm))
         Assert.Contains(db.Get_Option(103), Preview(frm))
+        frm.Properties.Item(0).Value = "Val d'Illiez"
+        frm.Button1.PerformClick()
+        Assert.DoesNotContain("Anna", Preview(frm))
 
         frm.Findnode("12")
         Dim monat As String = Today.AddDays(-5).ToString("MM.yyyy") ' the month of invoice 6 only
@@ -233,10 +240,13 @@ Public Class AuswertungTests
     End Sub
 
     <Fact>
-    Public Sub Closing_empties_the_layout_folder()
+    Public Sub Closing_deletes_the_files_the_window_wrote_and_keeps_the_layouts()
+        Dim vorher = Directory.GetFiles(db.Get_Option(100))
         Dim frm = Open_Window()
         frm.Findnode("2")
+        Assert.Equal(2, Directory.GetFiles(db.Get_Option(100)).Except(vorher).Count)
         frm.Close()
-        Assert.Empty(Directory.GetFiles(db.Get_Option(100)))
+        Assert.Equal(vorher, Directory.GetFiles(db.Get_Option(100)))
+        Assert.Contains(db.Get_Option(100) & "empty.frx", vorher)
     End Sub
 End Class

@@ -6,19 +6,26 @@ Public Class KrankengeschichteTests
 
     ''' <summary>Runs a call that shows a message box, answers it with result and returns its text.</summary>
     Friend Shared Function Answer(ByVal result As DialogResult, ByVal a As Action) As String
-        Dim msg As String = Nothing
+        Return Answers(a, result).FirstOrDefault
+    End Function
+
+    ''' <summary>Runs a call that shows message boxes, answers them with results in turn and returns their texts.</summary>
+    Friend Shared Function Answers(ByVal a As Action, ParamArray results() As DialogResult) As List(Of String)
+        Dim msgs As New List(Of String)
+        Dim last As Form = Nothing
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm")
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType.Name = "MessageBoxForm" AndAlso x IsNot last)
                                If f Is Nothing Then Return
-                               t.Stop()
-                               msg = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
-                               f.DialogResult = result
+                               last = f
+                               msgs.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                               f.DialogResult = results(msgs.Count - 1)
+                               If msgs.Count = results.Length Then t.Stop()
                            End Sub
         t.Start()
         a()
         t.Dispose()
-        Return msg
+        Return msgs
     End Function
 
     ''' <summary>Writes the rows loaded into db back as they were.</summary>
@@ -124,10 +131,13 @@ Public Class KrankengeschichteTests
         Try
             Dim kg = Open_KG(f)
             Assert.Equal("Zahnfleisch leicht gereizt", kg.txtBemerkung.Text)
+            kg.EintragBearbeitenToolStripMenuItem.PerformClick()
             kg.ToolStripButton1.PerformClick()
             Assert.Equal("", kg.txtBeschreibung.Text)
             Assert.Equal("", kg.txtBemerkung.Text)
             Assert.Equal(Today, kg.dtDatum.Value.Date)
+            ' the next save makes a new entry
+            Assert.Equal("Speichern", kg.btnSave.Text)
         Finally
             f.Close()
         End Try

@@ -99,7 +99,15 @@ Public Class MahnungenTests
             Assert.Contains("Rechnung Nr. 1", Assert.Single(Gedruckt()))
             Assert.Equal(Today, CDate(Faktura(1)("mahndatum1")).Date)
             Assert.True(IsDBNull(Faktura(2)("mahndatum1")))
+
+            ' a run that cannot print says so
+            f.C1Mahnungen1.Columns("mahnstop").Value = False
+            File.WriteAllText(drucker & ".txt", "")
+            Environment.SetEnvironmentVariable("DALVIVIO_PRINTER_DIR", drucker & ".txt")
+            Dim texte = KrankengeschichteTests.Answers(Sub() f.tsbtnMahnlauf1.PerformClick(), DialogResult.Yes, DialogResult.OK)
+            Assert.StartsWith("Mahnlauf abgebrochen", texte(1))
         Finally
+            File.Delete(drucker & ".txt")
             f.Close()
             KrankengeschichteTests.Restore(alt)
         End Try

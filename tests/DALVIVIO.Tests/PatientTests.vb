@@ -40,10 +40,20 @@ Public Class PatientTests
         Assert.Equal(2, f.PatientNr)
         Assert.Equal("2 Beispiel Hans Zürich", f.Text)
         Assert.Equal(f.Text, f.Label1.Text)
-        f.tsbtnnext.PerformClick()
-        Assert.Equal(4, f.PatientNr)
-        f.tsbtprev.PerformClick()
-        Assert.Equal(2, f.PatientNr)
+        ' 90 has the name, first name and place of 2, so it comes between 2 and 4
+        db.Exec_SQL("insert into privat (nrprivat, name, vorname, ort, aktiv) values (@p0, @p1, @p2, @p3, @p4)", 90, "Beispiel", "Hans", "Zürich", True)
+        Try
+            For Each nr In {90, 4}
+                f.tsbtnnext.PerformClick()
+                Assert.Equal(nr, f.PatientNr)
+            Next
+            For Each nr In {90, 2}
+                f.tsbtprev.PerformClick()
+                Assert.Equal(nr, f.PatientNr)
+            Next
+        Finally
+            db.Exec_SQL("delete from privat where nrprivat=@p0", 90)
+        End Try
         f.tsbtnlast.PerformClick()
         Assert.Equal(5, f.PatientNr)
         f.tsbtnnext.PerformClick()
@@ -64,6 +74,7 @@ Public Class PatientTests
     <Fact>
     Public Sub A_new_patient_is_made_from_the_template_which_stays()
         Dim neu As Integer = db.Get_DBKey("privat")
+        Dim vorlage As Object = Value("select cast(xmin as text) from privat where nrprivat=0")
         Try
             Dim f = Open_Patient(1)
             f.tsbtnnew.PerformClick()
@@ -71,6 +82,8 @@ Public Class PatientTests
             Assert.Equal(neu.ToString, f.PatientDetails1.txtnrprivat.Text)
             Assert.Equal(True, Value("select aktiv from privat where nrprivat=@p0", neu))
             Assert.Equal("", Value("select name from privat where nrprivat=0"))
+            ' the template row itself is not written
+            Assert.Equal(vorlage, Value("select cast(xmin as text) from privat where nrprivat=0"))
         Finally
             db.Exec_SQL("delete from privat where nrprivat=@p0", neu)
         End Try
@@ -91,8 +104,14 @@ Public Class PatientTests
             KrankengeschichteTests.Answer(DialogResult.Yes, Sub() f.tsbtnnext.PerformClick())
             Assert.Equal(4, f.PatientNr)
             Assert.Equal("Nur nachmittags", Value("select bemerkung from privat where nrprivat=2"))
+            ' the empty Gültig bis stays empty; a date picked there is saved
+            Assert.True(IsDBNull(Value("select gueltigbis from privat where nrprivat=2")))
+            f.PatientDetails1.dtgueltigbis.Value = #12/31/2030#
+            f.tsbtnSave.PerformClick()
+            Assert.Equal(#12/31/2030#, CDate(Value("select gueltigbis from privat where nrprivat=4")).Date)
         Finally
             db.Exec_SQL("update privat set bemerkung=@p0 where nrprivat=2", "Bitte morgens aufbieten")
+            db.Exec_SQL("update privat set gueltigbis=null where nrprivat in (2, 4)")
         End Try
     End Sub
 
@@ -132,6 +151,9 @@ Public Class PatientTests
             Assert.Contains("SEX=M", text)
             f.PatientNr = 0
             Assert.Contains("Pflichtfelder", KrankengeschichteTests.Answer(DialogResult.OK, Sub() f.btnVTX.PerformClick()))
+            db.Exec_SQL("update privat set strasse=null where nrprivat=2")
+            f.PatientNr = 2
+            Assert.Contains("Pflichtfelder", KrankengeschichteTests.Answer(DialogResult.OK, Sub() f.btnVTX.PerformClick()))
 
             db.Exec_SQL("update optionen set wert=@p0 where nroption=9999", "")
             f = Open_Patient(2)
@@ -139,6 +161,7 @@ Public Class PatientTests
             Assert.False(f.btnVTX.Visible)
         Finally
             db.Exec_SQL("update optionen set wert=@p0 where nroption=9999", "/bin/true")
+            db.Exec_SQL("update privat set strasse=@p0 where nrprivat=2", "Seestrasse 5")
             File.Delete(ini)
         End Try
     End Sub
@@ -160,6 +183,10 @@ Public Class PatientTests
             Assert.Equal(7, Value("select nrbehandler from recall where nrprivat=2 and datum='2030-01-15'"))
             f.PatientNr = 1
             Assert.Equal(1, f.Recall1.DataGridView1.Rows.Count)
+            ' the open journal tab follows the patient
+            f.SuperTabControl1.SelectedTab = f.SuperTabControl1.Tabs("Krankengeschichte")
+            f.PatientNr = 4
+            Assert.Equal(4, f.Krankengeschichte1.Patientnr)
         Finally
             db.Exec_SQL("delete from recall where nrprivat=@p0", 2)
         End Try
@@ -168,14 +195,19 @@ Public Class PatientTests
     <Fact>
     Public Sub Projektabrechnung_renames_and_hides_tabs()
         Globals.Applicationtype = Globals.ApplicationTypes.Projektabrechnung
+        db.Exec_SQL("update privat set behandler=null, mutierer=7 where nrprivat=2")
         Try
             Dim f = Open_Patient(2)
+            ' an empty Behandler leaves the item unchecked and the fields after it load
+            Assert.False(f.PatientDetails1.chklbAdresstyp.GetItemChecked(0))
+            Assert.Equal("7", f.PatientDetails1.txtMutierer.Text)
             Assert.Equal("Projekte", f.SuperTabControl1.Tabs("Behandlungen").Text)
             Assert.False(f.SuperTabControl1.Tabs("Recall").Visible)
             Assert.False(f.SuperTabControl1.Tabs("Abrechnung").Visible)
             Assert.Equal("Name/Firma", f.PatientDetails1.lblName.Text)
         Finally
             Globals.Applicationtype = Nothing
+            db.Exec_SQL("update privat set behandler=@p0, mutierer=1 where nrprivat=2", False)
         End Try
     End Sub
 End Class

@@ -3,6 +3,11 @@ Imports C1.Win.C1TrueDBGrid
 ''' <summary>MySecurity against the rows of securityobjects (needs stubs/start-database.sh).</summary>
 Public Class SecurityTests
 
+    ''' <summary>A text box of the type name that MySecurity handles as a C1 text box.</summary>
+    Private Class C1CSharpTextBox
+        Inherits TextBox
+    End Class
+
     Private Shared Sub Clear(form As String)
         Using db As New clsDB
             db.Exec_SQL("delete from securityobjects where formularname = @p0", form)
@@ -78,10 +83,18 @@ Public Class SecurityTests
         AddRow("frmSecTest", "Hauptmenu", "mnuExport", "menustrip", True, False)
         AddRow("frmSecTest", "grid", "Betrag", "C1TrueDBGrid", True, False)
         AddRow("frmSecTest", "grid", "Notiz", "C1TrueDBGrid", False, True)
+        AddRow("frmSecTest", "c1Weg", "", "C1CSharpTextBox", False, True)
+        AddRow("frmSecTest", "c1Gesperrt", "", "C1CSharpTextBox", True, False)
         Dim f As Form = TestForm("frmSecTest")
+        Dim weg As New C1CSharpTextBox With {.Name = "c1Weg"}
+        Dim gesperrt As New C1CSharpTextBox With {.Name = "c1Gesperrt"}
+        f.Controls.AddRange({weg, gesperrt})
         Try
             f.Show()
             Call New MySecurity().Set_Form_Security(f)
+            Assert.False(weg.Visible Or weg.ReadOnly)
+            Assert.True(gesperrt.ReadOnly)
+            Assert.False(gesperrt.Enabled)
             Dim tabs As TabControl = f.Controls("tabs")
             Assert.False(tabs.TabPages("tpA").Controls("txtName").Enabled)
             Assert.False(f.Controls("btnSave").Visible)
@@ -106,10 +119,15 @@ Public Class SecurityTests
             db.Exec_SQL("update securityobjects set mandantnr = 2 where formularname = @p0", "frmSecTest2")
         End Using
         Dim f As Form = TestForm("frmSecTest2")
+        Dim verbindung As String = Global.DALVIVIO.My.MySettings.Default.ConnectionString
         Try
             Call New MySecurity().Set_Form_Security(f)
             Assert.True(f.Controls("btnSave").Enabled)
+            ' without the database the error itself reaches the caller
+            Global.DALVIVIO.My.MySettings.Default("ConnectionString") = "Data Source=127.0.0.1,1"
+            Assert.Throws(Of SqlClient.SqlException)(Sub() Call New MySecurity().Set_Form_Security(f))
         Finally
+            Global.DALVIVIO.My.MySettings.Default("ConnectionString") = verbindung
             f.Dispose()
             Clear("frmSecTest2")
         End Try
@@ -168,14 +186,18 @@ Public Class SecurityTests
         box.Controls.Add(combo)
         f.Controls.Add(box)
         Dim txt As TextBox = CType(f.Controls("tabs"), TabControl).TabPages("tpA").Controls("txtName")
+        Dim c1 As New C1CSharpTextBox With {.Name = "c1Text"}
+        f.Controls.Add(c1)
         Try
             Dim s As New MySecurity
             s.Set_Form_Readonly(f)
             Assert.True(txt.ReadOnly)
+            Assert.True(c1.ReadOnly)
             Assert.False(combo.Enabled)
             Assert.False(f.Controls("btnSave").Enabled)
             s.Set_Form_Default(f)
             Assert.False(txt.ReadOnly)
+            Assert.False(c1.ReadOnly)
             Assert.True(combo.Enabled)
             Assert.True(f.Controls("btnSave").Enabled)
             ' ControlReadonly locks only what is inside the container.
