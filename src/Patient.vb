@@ -12,7 +12,7 @@ Public Class Patient
 
       Cursor = Cursors.WaitCursor
       ' OnLoad stays True while the number is pushed into the child controls. The journal control
-      ' gets the number here only while its tab is selected, otherwise when its tab is selected.
+      ' is set here only while its tab is open; otherwise it gets the number when its tab is selected.
       Globals.OnLoad = True
 
       m_nrpatient = value
