@@ -124,7 +124,7 @@ Public Class SecurityTests
             Call New MySecurity().Set_Form_Security(f)
             Assert.True(f.Controls("btnSave").Enabled)
             ' without the database the error itself reaches the caller
-            Global.DALVIVIO.My.MySettings.Default("ConnectionString") = "Data Source=127.0.0.1,1"
+            Global.DALVIVIO.My.MySettings.Default("ConnectionString") = "Data Source=127.0.0.1,1;Connect Timeout=1"
             Assert.Throws(Of SqlClient.SqlException)(Sub() Call New MySecurity().Set_Form_Security(f))
         Finally
             Global.DALVIVIO.My.MySettings.Default("ConnectionString") = verbindung
