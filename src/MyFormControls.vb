@@ -30,7 +30,7 @@ Public Class MyFormControls
             Using cmd As New SqlClient.SqlCommand("insert into securityobjects (securityobjectkey, mandantnr, formularname, myobject, mysecurityobjectname, myobjecttype, mylevel, caption) " &
                 "select (select coalesce(max(securityobjectkey), 0) + 1 from securityobjects), @mandant, @form, @object, @item, @type, @level, @caption " &
                 "where not exists (select 1 from securityobjects where mandantnr = @mandant and formularname = @form and myobject = @object and mysecurityobjectname = @item and myobjecttype = @type)", con)
-                cmd.Parameters.AddWithValue("@mandant", Invoicing.Support.AppGlobals.ScaleFactor)
+                cmd.Parameters.AddWithValue("@mandant", Invoicing.Support.AppGlobals.ClientNumber)
                 cmd.Parameters.AddWithValue("@form", MyFormname)
                 cmd.Parameters.AddWithValue("@object", MySecurityObject)
                 cmd.Parameters.AddWithValue("@item", MySecurityObjectItem)

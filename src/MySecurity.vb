@@ -78,9 +78,9 @@ Public Class MySecurity
                         Dim tsmi As ToolStripMenuItem = CType(d, ToolStripMenuItem)
                         tsmi.Visible = True
                         tsmi.Enabled = True
-                        For Each f2 As Object In d.DropDownItems
-                            If LCase(f2.GetType.Name) = "toolstripmenuitem" Then
-                                Dim tsmi2 As ToolStripMenuItem = CType(f2, ToolStripMenuItem)
+                        For Each subitem As Object In d.DropDownItems
+                            If LCase(subitem.GetType.Name) = "toolstripmenuitem" Then
+                                Dim tsmi2 As ToolStripMenuItem = CType(subitem, ToolStripMenuItem)
                                 tsmi2.Enabled = True
                                 tsmi2.Visible = True
                             End If
@@ -173,7 +173,7 @@ Public Class MySecurity
         Dim mymenu As Object = menu
         Dim mymenutype As Type = mymenu.GetType
 
-        securityControls.Add(New MyFormControls(mymenu, zgv_Formularnr, mymenutype.Name, Menuname, mymenu.Name, 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+        securityControls.Add(New MyFormControls(mymenu, zgv_Formularnr, mymenutype.Name, Menuname, mymenu.Name, 0, ""))   'Add Control 
 
         Me.ApplySecurity()
 
@@ -245,7 +245,7 @@ Public Class MySecurity
 
         Select Case myobjekt
             Case "splitcontainer"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim sc As SplitContainer = d
                 '1st Panel
                 For Each ctrl As Object In sc.Panel1.Controls
@@ -256,7 +256,7 @@ Public Class MySecurity
                     SetControlReadonly(ctrl)
                 Next
             Case "tabcontrol", "tabcontrolex"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim tc As TabControl = d
                 For Each tp As Object In tc.TabPages
                     d = tp
@@ -266,20 +266,20 @@ Public Class MySecurity
                 Dim t As TabPage = d
                 ' The parent TabControl's name is stored with the page. SetObjectAccess needs it
                 ' later to find the TabControl the page is removed from.
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, t.Parent.Name, 1, ""), Nothing, Nothing, Nothing)   'Add Control only the whole tabpage
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, t.Parent.Name, 1, ""))   'Add Control only the whole tabpage
                 For Each c As Control In t.Controls
                     d = c
                     SetControlReadonly(d)
                 Next
             Case "groupbox"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim t As GroupBox = d
                 For Each c As Control In t.Controls
                     d = c
                     SetControlReadonly(d)
                 Next
             Case "panel"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim t As Panel = d
                 For Each c As Control In t.Controls
                     d = c
@@ -347,7 +347,7 @@ Public Class MySecurity
 
         Select Case myobjekt
             Case "splitcontainer"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim sc As SplitContainer = d
                 '1st Panel
                 For Each ctrl As Object In sc.Panel1.Controls
@@ -358,7 +358,7 @@ Public Class MySecurity
                     SetControlDefault(ctrl)
                 Next
             Case "tabcontrol", "tabcontrolex"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim tc As TabControl = d
                 For Each tp As Object In tc.TabPages
                     d = tp
@@ -366,20 +366,20 @@ Public Class MySecurity
                 Next
             Case "tabpage"
                 Dim t As TabPage = d
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, t.Parent.Name, 1, ""), Nothing, Nothing, Nothing)   'Add Control only the whole tabpage
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, t.Parent.Name, 1, ""))   'Add Control only the whole tabpage
                 For Each c As Control In t.Controls
                     d = c
                     SetControlDefault(d)
                 Next
             Case "groupbox"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim t As GroupBox = d
                 For Each c As Control In t.Controls
                     d = c
                     SetControlDefault(d)
                 Next
             Case "panel"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim t As Panel = d
                 For Each c As Control In t.Controls
                     d = c
@@ -438,8 +438,8 @@ Public Class MySecurity
 
 #End Region
 
-    Private Sub LoadSessionSecurity(ByVal d As String)
-        '1. Load Data from DB!
+    Private Sub LoadSessionSecurity(ByVal formname As String)
+        'Load Data from DB!
 
         Try
             If securityData.Tables.Count > 0 Then securityData.Tables.Clear()
@@ -455,8 +455,8 @@ Public Class MySecurity
         MyCommand.Parameters.Add("@Formularname", SqlDbType.VarChar, 255)
         MyCommand.Parameters.Add("@Session_MandnrID", SqlDbType.Int, 4)
 
-        MyCommand.Parameters(0).Value = d
-        MyCommand.Parameters(1).Value = AppGlobals.ScaleFactor
+        MyCommand.Parameters(0).Value = formname
+        MyCommand.Parameters(1).Value = AppGlobals.ClientNumber
         MyCommand.CommandType = CommandType.StoredProcedure
         MyCommand.Connection = connection
 
@@ -489,7 +489,6 @@ Public Class MySecurity
     ''' entries means 100,000 comparisons.
     ''' </summary>
     Private Sub ApplySecurity()
-        '1. Get data from DB
 
         For zrowcount As Integer = 0 To securityData.Tables(0).Rows.Count - 1
             ' The cast to String or Boolean throws on a NULL column, so every row needs MyObject,
@@ -511,31 +510,31 @@ Public Class MySecurity
     End Sub
 
     ''' <summary>
-    ''' ctlvis receives the row's myRemove flag. For button, groupbox and menu item, hiding also
+    ''' ctlremove receives the row's myRemove flag. For button, groupbox and menu item, hiding also
     ''' disables. Types not listed here are left unchanged even if a row matches.
     ''' </summary>
-    Private Sub SetObjectAccess(ByRef ctlin As Object, ByVal ctlro As Boolean, ByVal ctlvis As Boolean, ByVal mysecuritylevel As String)
+    Private Sub SetObjectAccess(ByRef ctlin As Object, ByVal ctlro As Boolean, ByVal ctlremove As Boolean, ByVal mysecuritylevel As String)
 
         Dim object_type As String = LCase(ctlin.GetType.Name)
         Select Case object_type
             Case "button"
                 Dim btn As Button = CType(ctlin, Button)
                 If ctlro Then btn.Enabled = False
-                If ctlvis Then
+                If ctlremove Then
                     btn.Visible = False
                     btn.Enabled = False
                 End If
             Case "groupbox"
                 Dim t As GroupBox = CType(ctlin, GroupBox)
                 If ctlro Then t.Enabled = False
-                If ctlvis Then
+                If ctlremove Then
                     t.Visible = False
                     t.Enabled = False
                 End If
             Case "toolstripmenuitem"
                 Dim mymenu As ToolStripMenuItem = CType(ctlin, ToolStripMenuItem)
                 If ctlro Then mymenu.Enabled = False
-                If ctlvis Then
+                If ctlremove Then
                     mymenu.Visible = False
                     mymenu.Enabled = False
                 End If
@@ -543,7 +542,7 @@ Public Class MySecurity
             ' a MissingMemberException is raised at runtime.
             Case "textbox", "numbox", "combobox", "checkbox", "email_textbox", "panel", "ucdpmarea", "maskedtextbox", "c1dateedit" 'generic handling for some elements
                 If ctlro Then ctlin.Enabled = False
-                If ctlvis Then ctlin.Visible = False
+                If ctlremove Then ctlin.Visible = False
             Case "c1csharptextbox"
                 If ctlro Then ctlin.Enabled = False
                 Try
@@ -552,14 +551,14 @@ Public Class MySecurity
                 Catch ex As Exception
 
                 End Try
-                If ctlvis Then ctlin.Visible = False
+                If ctlremove Then ctlin.Visible = False
             ' A TabPage cannot be hidden by setting Visible, so removal means taking it out of its
             ' TabControl's TabPages. The TabControl is found through the first collected entry
             ' whose MySecurityObject equals the page's Parent.Name. Return skips the read-only
             ' branch because the page is already gone. If no such entry exists, the page stays and
             ' only the read-only rule applies.
             Case "tabpage"
-                If ctlvis Then
+                If ctlremove Then
                     Dim t As TabPage = CType(ctlin, TabPage)
                     For Each at As MyFormControls In securityControls
                         If at.MySecurityObject = t.Parent.Name Then
@@ -584,14 +583,14 @@ Public Class MySecurity
                     If ctlro Then
                         c1grid.Enabled = False
                     End If
-                    If ctlvis Then
+                    If ctlremove Then
                         ctlin.Visible = False
                     End If
                 Else 'splitcolumns when the securitylevel is set
                     If ctlro Then
                         c1grid.Splits(0).DisplayColumns(mysecuritylevel).Locked = True
                     End If
-                    If ctlvis Then
+                    If ctlremove Then
                         c1grid.Splits(0).DisplayColumns(mysecuritylevel).Visible = False
                     End If
 
@@ -664,17 +663,17 @@ Public Class MySecurity
 
         Select Case myobjekt
             Case "menustrip"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))
                 ' The strip's Text, not its Name, becomes parentName. Every item entry collected
                 ' under this strip is keyed by that text.
                 parentName = d.Text
                 CollectMenuStrip(d)
             Case "contextmenustrip"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))
                 parentName = d.Text
                 CollectContextMenu(d)
             Case "toolstrip"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))
                 Dim c1rb As ToolStrip = d
                 ' Each item is assigned to a ToolStripButton. Separators, labels, drop-downs and
                 ' other non-button items fail that conversion, and the inner Catch skips them.
@@ -682,7 +681,7 @@ Public Class MySecurity
                     For c As Integer = 0 To c1rb.Items.Count - 1
                         Try
                             Dim rbbtn As ToolStripButton = c1rb.Items(c)
-                            securityControls.Add(New MyFormControls(rbbtn, zgv_Formularnr, mytype.Name, d.Name, rbbtn.Name, 1, ""), Nothing, Nothing, Nothing)
+                            securityControls.Add(New MyFormControls(rbbtn, zgv_Formularnr, mytype.Name, d.Name, rbbtn.Name, 1, ""))
                         Catch ex As Exception
 
                         End Try
@@ -692,7 +691,7 @@ Public Class MySecurity
 
                 End Try
             Case "splitcontainer"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim sc As SplitContainer = d
                 '1st Panel
                 For Each ctrl As Object In sc.Panel1.Controls
@@ -703,7 +702,7 @@ Public Class MySecurity
                     CollectControl(ctrl)
                 Next
             Case "tabcontrol", "tabcontrolex"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim tc As TabControl = d
                 For Each tp As Object In tc.TabPages
                     d = tp
@@ -711,20 +710,20 @@ Public Class MySecurity
                 Next
             Case "tabpage"
                 Dim t As TabPage = d
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, t.Parent.Name, 1, ""), Nothing, Nothing, Nothing)   'Add Control only the whole tabpage
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, t.Parent.Name, 1, ""))   'Add Control only the whole tabpage
                 For Each c As Control In t.Controls
                     d = c
                     CollectControl(d)
                 Next
             Case "groupbox"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim t As GroupBox = d
                 For Each c As Control In t.Controls
                     d = c
                     CollectControl(d)
                 Next
             Case "panel"
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim t As Panel = d
                 For Each c As Control In t.Controls
                     d = c
@@ -734,10 +733,10 @@ Public Class MySecurity
                 ' One entry is added for the grid with an empty item, then one per column keyed by
                 ' Caption. A row with an empty MySecurityObjectName therefore addresses the grid
                 ' itself, not a column.
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim t As C1.Win.C1TrueDBGrid.C1TrueDBGrid = d
                 For i As Integer = 0 To t.Columns.Count - 1
-                    securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, t.Columns(i).Caption, 0, t.Columns(i).Caption), Nothing, Nothing, Nothing)   'Add Control 
+                    securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, t.Columns(i).Caption, 0, t.Columns(i).Caption))   'Add Control 
                 Next
                 'Contextmenustrip
                 Try
@@ -755,7 +754,7 @@ Public Class MySecurity
                 Next
             Case "treeview"
 
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
                 Dim mytree As TreeView = d
 
                 Try
@@ -772,7 +771,7 @@ Public Class MySecurity
             Case Else
                 '----> Rest of the controls:
                 'just add the control
-                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""), Nothing, Nothing, Nothing)   'Add Control 
+                securityControls.Add(New MyFormControls(d, zgv_Formularnr, mytype.Name, d.Name, "", 0, ""))   'Add Control 
 
         End Select
 
@@ -790,10 +789,9 @@ Public Class MySecurity
 
         For Each c1rt As Object In c1r.Items
             If LCase(c1rt.GetType.Name) = "toolstripmenuitem" Then
-                securityControls.Add(New MyFormControls(c1rt, zgv_Formularnr, "menustrip", parentName, c1rt.Name, menuLevel, ""), Nothing, Nothing, Nothing)
+                securityControls.Add(New MyFormControls(c1rt, zgv_Formularnr, "menustrip", parentName, c1rt.Name, menuLevel, ""))
                 Dim c1rbt As ToolStripMenuItem = c1rt
                 CollectMenuItems(c1rbt)
-                c1rt = c1rbt
             End If
         Next
 
@@ -811,10 +809,9 @@ Public Class MySecurity
         Try
             For Each ctmi As Object In ctxtmnu.Items
                 If LCase(ctmi.GetType.Name) = "toolstripmenuitem" Then
-                    securityControls.Add(New MyFormControls(ctmi, zgv_Formularnr, "menustrip", parentName, ctmi.Name, menuLevel, ""), Nothing, Nothing, Nothing)
+                    securityControls.Add(New MyFormControls(ctmi, zgv_Formularnr, "menustrip", parentName, ctmi.Name, menuLevel, ""))
                     Dim c1rbt As ToolStripMenuItem = ctmi
                     CollectMenuItems(c1rbt)
-                    ctmi = c1rbt
                 End If
             Next
         Catch ex As Exception
@@ -833,10 +830,9 @@ Public Class MySecurity
         menuLevel += 1
         For Each tsmi As Object In c1rbt.DropDownItems
             If LCase(tsmi.GetType.Name) = "toolstripmenuitem" Then
-                securityControls.Add(New MyFormControls(tsmi, zgv_Formularnr, "menustrip", parentName, tsmi.Name, menuLevel, ""), Nothing, Nothing, Nothing)
+                securityControls.Add(New MyFormControls(tsmi, zgv_Formularnr, "menustrip", parentName, tsmi.Name, menuLevel, ""))
                 Dim tsmib As ToolStripMenuItem = CType(tsmi, ToolStripMenuItem)
                 CollectMenuItems(tsmib)
-                tsmi = tsmib
             End If
         Next
         menuLevel -= 1
@@ -1048,7 +1044,7 @@ Public Class MySecurity
         sqlcmd.Parameters.Add("@Mandantnr", SqlDbType.Int, 4)
 
         sqlcmd.Parameters(0).Value = key
-        sqlcmd.Parameters(1).Value = AppGlobals.ScaleFactor
+        sqlcmd.Parameters(1).Value = AppGlobals.ClientNumber
 
         sqlcmd.CommandType = CommandType.StoredProcedure
         sqlcmd.Connection = connection

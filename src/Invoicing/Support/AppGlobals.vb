@@ -17,7 +17,7 @@ Module AppGlobals
     Public PendingItems As New Collection
     Public InvoiceTable As New DataTable
     Public AuxiliaryTable As New DataTable
-    Public ScaleFactor As Integer = 1
+    Public ClientNumber As Integer = 1
     Public WithEvents EVH As New Generic_Event_Handler
     Public IsDirty As Boolean = False
     Public PrintCopies As Integer = 1
