@@ -46,7 +46,7 @@ Public Class Patient
   ''' both let the form close.
   ''' </summary>
   Private Sub Patient_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-    If detail_has_changes() = False Then
+    If Check_Changes() = False Then
       e.Cancel = True
     End If
 
@@ -57,8 +57,7 @@ Public Class Patient
   ''' save event and No discards the edits. Both return True, as does having no changes. Only the
   ''' details and billing controls are checked for changes.
   ''' </summary>
-  Public Function detail_has_changes()
-    Dim stmp As String
+  Public Function Check_Changes()
     Dim bhas_changes As Boolean
 
     bhas_changes = False
@@ -67,23 +66,22 @@ Public Class Patient
     If PatientAbrechnung1.HasChanges = True Then bhas_changes = True
 
     If bhas_changes Then
-      stmp = "Daten wurden verändert. Änderungen speichern?"
-      Select Case MsgBox(stmp, vbQuestion + vbYesNoCancel)
+      Select Case MsgBox("Daten wurden verändert. Änderungen speichern?", vbQuestion + vbYesNoCancel)
         Case vbCancel
-          detail_has_changes = False
+          Check_Changes = False
           Exit Function
         Case vbNo
-          detail_has_changes = True
+          Check_Changes = True
           Exit Function
         Case vbYes
           save_data()
-          detail_has_changes = True
+          Check_Changes = True
           Exit Function
         Case Else
           Exit Function
       End Select
     End If
-    detail_has_changes = True
+    Check_Changes = True
   End Function
 
 #End Region
@@ -194,7 +192,7 @@ Public Class Patient
 #Region "Recordhandling"
 
   Public Sub tsbtnfirst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtnfirst.Click
-    If detail_has_changes() = False Then Exit Sub
+    If Check_Changes() = False Then Exit Sub
 
     Dim db As New clsDB
     ' nrprivat>0 keeps the template row 0 out of paging.
@@ -206,7 +204,7 @@ Public Class Patient
 
   Private Sub tsbtnlast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtnlast.Click
 
-    If detail_has_changes() = False Then Exit Sub
+    If Check_Changes() = False Then Exit Sub
 
     Dim db As New clsDB
     db.Get_Tabledata("Patient", "", db.Get_SQL(10), "", False, Nothing)
@@ -217,9 +215,8 @@ Public Class Patient
 
   Private Sub tsbtnnext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtnnext.Click
 
-    If detail_has_changes() = False Then Exit Sub
+    If Check_Changes() = False Then Exit Sub
 
-    Dim newnr As Integer = 0
     Dim db As New clsDB
 
     Try
@@ -248,9 +245,8 @@ Public Class Patient
 
   Private Sub tsbtprev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtprev.Click
 
-    If detail_has_changes() = False Then Exit Sub
+    If Check_Changes() = False Then Exit Sub
 
-    Dim newnr As Integer = 0
     Dim db As New clsDB
     Try
       Me.Cursor = Cursors.WaitCursor
@@ -393,7 +389,7 @@ Public Class Patient
 
   End Sub
 
-  Private Sub tnVTX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVTX.Click
+  Private Sub btnVTX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVTX.Click
     tsbtnVTX_Click(sender, e)
   End Sub
 

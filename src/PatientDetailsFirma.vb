@@ -291,7 +291,7 @@ Public Class PatientDetailsFirma
                         Try
                             CB.SelectedValue = DR(dc.ColumnName)
                         Catch
-                            CB.SelectedValue = (-1)
+                            CB.SelectedValue = -1
                         End Try
 
                         Exit For
@@ -398,8 +398,7 @@ Public Class PatientDetailsFirma
             End Try
         End If
         For i = 0 To chklbAdresstyp.Items.Count - 1
-            Dim x As String = UCase(chklbAdresstyp.Items.Item(i).ToString)
-            If x = UCase(feldname) Then
+            If UCase(chklbAdresstyp.Items.Item(i).ToString) = UCase(feldname) Then
                 Try
                     ' The value comes in as text such as "True" or "False". Text that cannot be
                     ' read as a Boolean, such as the empty string from a DBNull, raises an error
@@ -511,8 +510,7 @@ Public Class PatientDetailsFirma
                 ' If no item text matches, the function falls through and returns 0, which saves
                 ' the type as not set.
                 For i = 0 To chklbAdresstyp.Items.Count - 1
-                    Dim x As String = UCase(chklbAdresstyp.Items.Item(i).ToString)
-                    If x = UCase(feldname) Then
+                    If UCase(chklbAdresstyp.Items.Item(i).ToString) = UCase(feldname) Then
                         Return chklbAdresstyp.GetItemChecked(i)
                     End If
                 Next
