@@ -11,9 +11,7 @@ Public Class frmAuswertung
     Public Function Findnode(ByVal keyvalue As String) As Boolean
 
         Try
-            Dim foundnode As TreeNode
-            foundnode = SearchTheTreeView(TreeReporting, keyvalue)
-            TreeReporting.SelectedNode = foundnode
+            TreeReporting.SelectedNode = SearchTheTreeView(TreeReporting, keyvalue)
 
 
             Return True
@@ -97,8 +95,8 @@ Public Class frmAuswertung
 
                     'Set the top level node
                     Dim oTreeNode As TreeNode = New TreeNode
-                    oTreeNode.Text = CStr(oDR("Bezeichnung").ToString)
-                    oTreeNode.Tag = CStr(oDR("nrreport").ToString)
+                    oTreeNode.Text = oDR("Bezeichnung").ToString
+                    oTreeNode.Tag = oDR("nrreport").ToString
                     oTreeNode.ImageIndex = 0
                     oTreeNode.SelectedImageIndex = 0
                     oTreeNode.StateImageIndex = 0
@@ -119,8 +117,8 @@ Public Class frmAuswertung
     Private Sub RecursivelyLoadTree(ByVal oDataRow As DataRow, ByRef oNode As TreeNode)
         For Each oCategoryRow As DataRow In oDataRow.GetChildRows("SelfRefenceRelation")
             Dim oTreeNode As New TreeNode
-            oTreeNode.Text = CStr(oCategoryRow("Bezeichnung").ToString)
-            oTreeNode.Tag = CStr(oCategoryRow("nrreport").ToString)
+            oTreeNode.Text = oCategoryRow("Bezeichnung").ToString
+            oTreeNode.Tag = oCategoryRow("nrreport").ToString
             oTreeNode.ImageIndex = 1
             oTreeNode.SelectedImageIndex = 1
             oTreeNode.StateImageIndex = 1
@@ -282,7 +280,7 @@ Public Class frmAuswertung
 
                 Select Case UCase(repparam.Parametertype)
                     Case "TABLE"
-                        Dim tables() As String = repparam.ParameterDefault.ToString.Split(";")
+                        Dim tables() As String = repparam.ParameterDefault.Split(";")
                         Properties.Item.Add(repparam.Parameterbezeichnung, tables(0), False, "Tabellenauswahl", repparam.description, True)
                         Properties.Item(Properties.Item.Count - 1).Datasource = tables
                         Properties.Item(Properties.Item.Count - 1).IsDropdownResizable = False
@@ -293,22 +291,22 @@ Public Class frmAuswertung
 
                     Case "DATATABLE"
 
-                        Dim tables() As String = repparam.ParameterDefault.ToString.Split(";")
+                        Dim tables() As String = repparam.ParameterDefault.Split(";")
                         Dim intdb As New clsDB
                         intdb.Get_Tabledata("Parameter", "", repparam.ParameterDefault, "", False, Nothing)
                         Dim parameterstring As String = ""
-                        For Each lineView2 As DataRow In intdb.dsDaten.Tables(0).Rows
+                        For Each row As DataRow In intdb.dsDaten.Tables(0).Rows
                             If parameterstring <> "" Then
                                 parameterstring = parameterstring & "~"
                             End If
                             If intdb.dsDaten.Tables(0).Columns.Count > 1 Then
                                 Try
-                                    parameterstring = parameterstring & lineView2.Item(0).ToString & " -- " & lineView2.Item(1).ToString
+                                    parameterstring = parameterstring & row.Item(0).ToString & " -- " & row.Item(1).ToString
                                 Catch ex As Exception
                                     MsgBox(ex.Message)
                                 End Try
                             Else
-                                parameterstring = parameterstring & lineView2.Item(0)
+                                parameterstring = parameterstring & row.Item(0)
                             End If
 
 
@@ -341,57 +339,51 @@ Public Class frmAuswertung
                                         Case "lastyear"
                                             Properties.Item.Add(repparam.Parameterbezeichnung, Year(Now) - 1, False, "Parameter", repparam.description, True)
                                         Case "firstofcurrentyear"
-                                            Dim lastday As Date = CDate("01.01." & Year(Now).ToString)
-                                            Properties.Item.Add(repparam.Parameterbezeichnung, New Date(lastday.Ticks), False, "Parameter", repparam.description, True)
+                                            Properties.Item.Add(repparam.Parameterbezeichnung, CDate("01.01." & Year(Now).ToString), False, "Parameter", repparam.description, True)
                                         Case "lastofcurrentyear"
-                                            Dim lastday As Date = CDate("31.12." & Year(Now).ToString)
-                                            Properties.Item.Add(repparam.Parameterbezeichnung, New Date(lastday.Ticks), False, "Parameter", repparam.description, True)
+                                            Properties.Item.Add(repparam.Parameterbezeichnung, CDate("31.12." & Year(Now).ToString), False, "Parameter", repparam.description, True)
                                         Case "firstofcurrentmonth"
-                                            Dim lastmonth As String = Month(Now).ToString
-                                            Do While Len(lastmonth) < 2
-                                                lastmonth = "0" & lastmonth
+                                            Dim monthtext As String = Month(Now).ToString
+                                            Do While Len(monthtext) < 2
+                                                monthtext = "0" & monthtext
                                             Loop
-                                            Dim lastday As Date = CDate("01." & lastmonth & "." & Year(Now).ToString)
-
-                                            Properties.Item.Add(repparam.Parameterbezeichnung, New Date(lastday.Ticks), False, "Parameter", repparam.description, True)
+                                            Properties.Item.Add(repparam.Parameterbezeichnung, CDate("01." & monthtext & "." & Year(Now).ToString), False, "Parameter", repparam.description, True)
                                         Case "lastofcurrentmonth"
-                                            Dim lastday As Date = GetLastDayOfMonth(Month(Now), Year(Now))
-                                            Properties.Item.Add(repparam.Parameterbezeichnung, New Date(lastday.Ticks), False, "Parameter", repparam.description, True)
+                                            Properties.Item.Add(repparam.Parameterbezeichnung, GetLastDayOfMonth(Month(Now), Year(Now)), False, "Parameter", repparam.description, True)
 
                                         Case "currentdate"
-                                            Dim lastday As Date = CDate(Now.ToShortDateString)
-                                            Properties.Item.Add(repparam.Parameterbezeichnung, New Date(lastday.Ticks), False, "Parameter", repparam.description, True)
+                                            Properties.Item.Add(repparam.Parameterbezeichnung, CDate(Now.ToShortDateString), False, "Parameter", repparam.description, True)
 
                                         Case "monthtable"
 
-                                            Dim tables() As String = repparam.ParameterDefault.ToString.Split(";")
+                                            Dim tables() As String = repparam.ParameterDefault.Split(";")
 
                                             Dim tmpdatatable As New DataTable
                                             tmpdatatable.Columns.Add("Keyvalue")
                                             tmpdatatable.Columns.Add("Value")
 
-                                            Dim lastday As Date = FirstDayOfMonth(Now)
-                                            lastday = lastday.AddMonths(12)
+                                            Dim monthdate As Date = FirstDayOfMonth(Now)
+                                            monthdate = monthdate.AddMonths(12)
                                             For d As Integer = 1 To 24
                                                 Dim new_row As DataRow = tmpdatatable.NewRow
-                                                new_row.Item(0) = Month_Year(lastday)
-                                                new_row.Item(1) = Month_Year_Name(lastday)
+                                                new_row.Item(0) = Month_Year(monthdate)
+                                                new_row.Item(1) = Month_Year_Name(monthdate)
                                                 tmpdatatable.Rows.Add(new_row)
-                                                lastday = lastday.AddMonths(-1)
+                                                monthdate = monthdate.AddMonths(-1)
                                             Next
                                             Dim parameterstring As String = ""
-                                            For Each lineView2 As DataRow In tmpdatatable.Rows
+                                            For Each row As DataRow In tmpdatatable.Rows
                                                 If parameterstring <> "" Then
                                                     parameterstring = parameterstring & "~"
                                                 End If
                                                 If tmpdatatable.Columns.Count > 1 Then
                                                     Try
-                                                        parameterstring = parameterstring & lineView2.Item(0).ToString & " -- " & lineView2.Item(1).ToString
+                                                        parameterstring = parameterstring & row.Item(0).ToString & " -- " & row.Item(1).ToString
                                                     Catch ex As Exception
                                                         MsgBox(ex.Message)
                                                     End Try
                                                 Else
-                                                    parameterstring = parameterstring + lineView2.Item(0)
+                                                    parameterstring = parameterstring + row.Item(0)
                                                 End If
 
 
@@ -422,23 +414,22 @@ Public Class frmAuswertung
     End Function
 
     Public Function FirstDayOfMonth(ByVal sourceDate As DateTime) As DateTime
-        Dim firstDay As DateTime = New DateTime(sourceDate.Year, sourceDate.Month, 1)
-        Return firstDay
+        Return New DateTime(sourceDate.Year, sourceDate.Month, 1)
     End Function
     Public Function Month_Year(ByVal d As Date) As String
-        Dim lastmonth As String = Month(d).ToString
-        Do While Len(lastmonth) < 2
-            lastmonth = "0" & lastmonth
+        Dim monthtext As String = Month(d).ToString
+        Do While Len(monthtext) < 2
+            monthtext = "0" & monthtext
         Loop
-        Return lastmonth & "." & Year(d).ToString
+        Return monthtext & "." & Year(d).ToString
     End Function
     Public Function Month_Year_Name(ByVal d As Date) As String
-        Dim lastmonth As String = Month(d).ToString
-        Do While Len(lastmonth) < 2
-            lastmonth = "0" & lastmonth
+        Dim monthtext As String = Month(d).ToString
+        Do While Len(monthtext) < 2
+            monthtext = "0" & monthtext
         Loop
         Dim Monthname As String
-        Select Case lastmonth
+        Select Case monthtext
             Case "01"
                 Monthname = "Januar"
             Case "02"
@@ -620,7 +611,7 @@ Public Class frmAuswertung
                     Report.SetParameterValue(param.Parameterbezeichnung, paramvalueint)
                 Else
                     If Not Paramvalue = "" Then
-                        Report.SetParameterValue(param.Parameterbezeichnung, paramvalueint.ToString)
+                        Report.SetParameterValue(param.Parameterbezeichnung, paramvalueint)
                     Else
                         Report.SetParameterValue(param.Parameterbezeichnung, Properties.Item(i - 1).Value.ToString)
                     End If
@@ -829,10 +820,10 @@ Public Class frmAuswertung
         'die Dateien löschen, die das Fenster im user-temp Ordner geschrieben hat
         Dim tempdir As String = intdb.Get_Option(100, True)
 
-        DeleteDirectory(tempdir)
+        DeleteWrittenFiles(tempdir)
 
     End Sub
-    Private Sub DeleteDirectory(ByVal path As String)
+    Private Sub DeleteWrittenFiles(ByVal path As String)
         If System.IO.Directory.Exists(path) Then
             Dim files() As String = System.IO.Directory.GetFiles(path)
             For Each filename As String In files
