@@ -73,19 +73,19 @@ Module Globals
     ''' </summary>
     Public Function FindNode(ByVal _nodeCollection As NodeCollection, ByVal SearchVal As Integer, ByVal SearchString As String) As Node
         For Each _node As Node In _nodeCollection
-            ' ### Abgleich: Tag mit übergebenem Suchwert
+            ' Abgleich: Tag mit übergebenem Suchwert
             If _node.Tag = SearchVal Then
                 Return _node
             End If
 
-            ' ### Rekursion: verschachtelte Nodes auf Treffer durchsuchen  
+            ' Rekursion: verschachtelte Nodes auf Treffer durchsuchen  
             Dim foundNode As Node = FindNode(_node.Nodes, SearchVal, SearchString)
             If Not foundNode Is Nothing Then
                 Return foundNode
             End If
         Next
 
-        ' ### Kein Treffer gefunden  
+        ' Kein Treffer gefunden  
         Return Nothing
     End Function
     Public pdfCollection As New Collection

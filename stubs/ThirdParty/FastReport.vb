@@ -91,7 +91,7 @@ Namespace FastReport
                     If col > line.Length Then line.Append(" "c, col - line.Length)
                     line.Append(Expand(CStr(o.Attribute("Text")), src, row))
                 Next
-                lines.AddRange(line.ToString.Replace(vbCrLf, vbLf).Split(ChrW(10)))
+                lines.AddRange(line.ToString.Replace(vbCrLf, vbLf).Split(ControlChars.Lf))
             Next
         End Sub
 
@@ -193,7 +193,7 @@ Namespace FastReport
             Dim kids As New List(Of String)
             For Each p In pages
                 Dim s As New StringBuilder("BT /F1 10 Tf 12 TL 40 800 Td" & vbLf)
-                For Each l In p.Replace(vbCrLf, vbLf).Split(ChrW(10))
+                For Each l In p.Replace(vbCrLf, vbLf).Split(ControlChars.Lf)
                     s.Append("(" & l.Replace("\", "\\").Replace("(", "\(").Replace(")", "\)").Replace(vbTab, "    ") & ") Tj T*" & vbLf)
                 Next
                 s.Append("ET")

@@ -31,7 +31,7 @@ Public Class GlobalsTests
     <Fact>
     Public Sub RoundToNearestHalf_computes_half_steps()
         ' The format is a hidden string, which stays empty here: only the computed value is compared.
-        Assert.Equal(CDbl(12.35).ToString(""), AppGlobals.RoundToNearestHalf("12.37"))
+        Assert.Equal(12.35.ToString(""), AppGlobals.RoundToNearestHalf("12.37"))
         Assert.Throws(Of InvalidCastException)(Function() AppGlobals.RoundToNearestHalf(""))
     End Sub
 

@@ -42,22 +42,22 @@ Module AppGlobals
     Public LicenseKeyGenerator As New SHUKeyGen.clsKeyGen("", "", "", "", "", GetString(91382), GetString(91402))
     Public Function RoundToNearestHalf(ByVal value As String) As String
         ' CDbl throws on empty or non-numeric text.
-        Dim i As Double = CDbl(value)
-        i = System.Math.Round(i * 2, 1) / 2
-        Return i.ToString(GetString(91512))
+        Dim amount As Double = CDbl(value)
+        amount = System.Math.Round(amount * 2, 1) / 2
+        Return amount.ToString(GetString(91512))
     End Function
     ''' <summary>
     ''' Searches depth-first, checking each node before its children, so the first match in that
     ''' order wins. Returns Nothing when no node matches or the collection is empty.
     ''' </summary>
     Public Function FindNodeByTag(ByVal nodes As NodeCollection, ByVal tagValue As Integer, ByVal text As String) As Node
-        For Each i As Node In nodes
-            If i.Tag = tagValue Then
-                Return i
+        For Each node As Node In nodes
+            If node.Tag = tagValue Then
+                Return node
             End If
-            Dim n As Node = FindNodeByTag(i.Nodes, tagValue, text)
-            If Not n Is Nothing Then
-                Return n
+            Dim foundNode As Node = FindNodeByTag(node.Nodes, tagValue, text)
+            If Not foundNode Is Nothing Then
+                Return foundNode
             End If
         Next
         Return Nothing
